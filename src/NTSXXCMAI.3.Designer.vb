@@ -1,0 +1,50 @@
+Partial Public Class NTSXXCMAI
+    Inherits SOLNONEXUserControl
+
+    Public WithEvents tlbNuovaCartella As SOLNONEXBarButtonItem
+    Public WithEvents tlbCancellaCartella As SOLNONEXBarButtonItem
+    Public WithEvents pnMenu As SOLNONEXPanel
+    Public WithEvents pnDestra As SOLNONEXPanel
+    Public WithEvents slMiddle As SOLNONEXSplitter
+    Public WithEvents tlbSposta As SOLNONEXBarButtonItem
+    Public WithEvents tlbMultiDitta As SOLNONEXBarMenuItem
+    Public WithEvents pnGrid As SOLNONEXPanel
+    Public WithEvents pnEmail As SOLNONEXPanel
+    Public WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Public WithEvents tmAggiorna As System.Windows.Forms.Timer
+    Public WithEvents tlbAggiorna As SOLNONEXBarMenuItem
+    Public WithEvents ttController As SOLNONEXToolTipController
+    Public WithEvents tlbSelezionaTutto As SOLNONEXBarButtonItem
+    Public WithEvents tlbDeselezionaTutto As SOLNONEXBarButtonItem
+    Public WithEvents tlbSpostaCartella As SOLNONEXBarButtonItem
+    Public WithEvents tlbStrumGriglia As SOLNONEXBarSubItem
+    Public WithEvents tlbApri As SOLNONEXBarButtonItem
+    Public WithEvents tlbRisp As SOLNONEXBarButtonItem
+    Public WithEvents tlbRispTutti As SOLNONEXBarButtonItem
+    Public WithEvents tlbInoltr As SOLNONEXBarButtonItem
+    Public WithEvents tlbComeDaLeggere As SOLNONEXBarButtonItem
+    Public WithEvents tlbSeleziona As SOLNONEXBarButtonItem
+    Public WithEvents tlbDeseleziona As SOLNONEXBarButtonItem
+    Public WithEvents tlbFirma As SOLNONEXBarButtonItem
+    Public WithEvents tlbConfigura As SOLNONEXBarButtonItem
+    Public WithEvents tlbTree As SOLNONEXBarSubItem
+    Public WithEvents tlbNewDir As SOLNONEXBarButtonItem
+    Public WithEvents tlbMovDir As SOLNONEXBarButtonItem
+    Public WithEvents tlbDelDir As SOLNONEXBarButtonItem
+    Public WithEvents tlbCondividi As SOLNONEXBarButtonItem
+    Public WithEvents tlbEliminaCond As SOLNONEXBarButtonItem
+    Public WithEvents tlbEliminaCondivisione As SOLNONEXBarButtonItem
+    Public WithEvents ceXxvmai As NTSXXVMAI
+    Public WithEvents pnFiltro As SOLNONEXPanel
+    Public WithEvents lbFiltro As SOLNONEXLabel
+    Public WithEvents cmdRimuoviFiltro As SOLNONEXButton
+    Public WithEvents lbFiltroEmail As SOLNONEXLabel
+    Public WithEvents edFiltroEmail As SOLNONEXTextBoxStr
+    Public WithEvents cmdApplica As SOLNONEXButton
+    Public WithEvents lbEmailFiltro As SOLNONEXLabel
+    Public WithEvents tlbFiltro As SOLNONEXBarMenuItem
+    Public WithEvents NotifyIcon1 As System.Windows.Forms.NotifyIcon
+    Public WithEvents lbFiltroLead As SOLNONEXLabel
+    Public WithEvents edFiltroLead As SOLNONEXTextBoxNum
+    Public WithEvents cbFiltroLead As SOLNONEXComboBox
+End Class
