@@ -10,7 +10,7 @@ Partial Public Class NTSXXCMAI
     ''' Fills the planner with the activities for the requested period. It only runs for GETDATA
     ''' while the planner panel is visible.
     ''' </summary>
-    Public Overridable Sub cePlan_SOLNONEXRequestData(ByVal sender As System.Object, ByRef e As SOLNONEXEventArgs) Handles cePlan.SOLNONEXRequestData
+    Public Overridable Sub cePlan_SOLNONEXRequestData(ByVal sender As System.Object, ByRef e As SOLNONEXEventArgs) Handles cePlan.NTSRequestData
         Dim dtCal As DataTable = New DataTable
         Dim lRetVal As Boolean
         Dim strRet As String
@@ -183,7 +183,7 @@ Partial Public Class NTSXXCMAI
         End Try
     End Sub
 
-    Public Overridable Sub cePlan_SOLNONEXEditAppointmentFormShow(ByVal sender As System.Object, ByRef e As SOLNONEXEventArgs) Handles cePlan.SOLNONEXEditAppointmentFormShow
+    Public Overridable Sub cePlan_SOLNONEXEditAppointmentFormShow(ByVal sender As System.Object, ByRef e As SOLNONEXEventArgs) Handles cePlan.NTSEditAppointmentFormShow
         Dim strRet As String
         Dim strDitta As String = ""
         Dim lCodCract As Integer = 0

@@ -9,9 +9,6 @@ Imports System.Windows.Forms
 Partial Public Class NTSXXCMAI
   Inherits NTSUserControl
 
-  Public Property NTSMenuContextEmail As NTSBarSubItem
-  Public Property NTSMenuContextCartella As NTSBarSubItem
-
   Public Overridable Sub NTSSetParam(ByRef Menu As CLE__MENU, ByVal NomeCampo As String, ByVal ChildChiamante As String, ByRef Param As CLE__CLDP)
     Try
       oMenu = Menu

@@ -1,0 +1,30 @@
+''' <summary>
+''' The start, the host's part only: application and menu of the host stand-in (its plain login),
+''' a child window with the mail control docked in it.
+''' </summary>
+Module Program
+
+  <STAThread>
+  Sub Main()
+    Application.EnableVisualStyles()
+
+    Dim oApp As New CLE__APP
+    Dim oMenu As New CLE__MENU(oApp)
+
+    Dim frm As New FRM__CHIL
+    frm.Init(oMenu, Nothing, oApp.Ditta)
+    frm.Text = "Posta elettronica - " & oApp.User.Nome & " - " & oApp.Ditta
+    frm.StartPosition = FormStartPosition.Manual
+    frm.Location = New Point(0, 0)
+    frm.Size = New Size(1200, 800)
+
+    Dim ctlCmai As New NTSXXCMAI
+    ctlCmai.Dock = DockStyle.Fill
+    frm.Controls.Add(ctlCmai)
+    ' After the control is in the window: NTSSetParam finds its window with FindForm.
+    ctlCmai.NTSSetParam(oMenu, "", "BNXXCMAI", Nothing)
+
+    Application.Run(frm)
+  End Sub
+
+End Module

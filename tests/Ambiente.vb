@@ -1,0 +1,33 @@
+' Test helpers: a fresh database with the module's schema, and the mail control started in a
+' child window as Sub Main starts it.
+Imports Npgsql
+Imports System.IO
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module Ambiente
+  Public ReadOnly strServer As String = CLE__APP.NzEnv("SYTAVAN_TEST_SERVER", "Host=127.0.0.1;Port=55432;Username=postgres")
+
+  ' Creates an empty database with BEXXCMAI/schema.sql and returns an application object on it.
+  Public Function NuovaApp(Optional ByVal strOperat As String = "mario", Optional ByVal strDitta As String = "DITTA1") As CLE__APP
+    Dim strDb As String = "t_" & Guid.NewGuid.ToString("N").Substring(0, 12)
+    Using cn As New NpgsqlConnection(strServer & ";Database=postgres")
+      cn.Open()
+      Using cmd As New NpgsqlCommand("CREATE DATABASE " & strDb, cn)
+        cmd.ExecuteNonQuery()
+      End Using
+    End Using
+    Dim oApp As New CLE__APP
+    oApp.ConnectionString = strServer & ";Database=" & strDb
+    oApp.User.Nome = strOperat
+    oApp.Ditta = strDitta
+    oApp.DbExec(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.sql")))
+    Return oApp
+  End Function
+
+  ' A POP3 account of the operator in his company, as the account set-up window saves it.
+  Public Sub NuovoAccount(ByVal oApp As CLE__APP, ByVal strEmail As String, Optional ByVal strTipo As String = "POP3", Optional ByVal strDitta As String = Nothing)
+    oApp.DbExec("INSERT INTO emailacc (codditt, em_opnome, em_email, em_tipo, em_server, em_porta, em_utente, em_password) VALUES (@p0, @p1, @p2, @p3, '127.0.0.1', @p4, @p2, 'secret')",
+                If(strDitta, oApp.Ditta), oApp.User.Nome, strEmail, strTipo, If(strTipo = "IMAP", 10143, 10110))
+  End Sub
+End Module
