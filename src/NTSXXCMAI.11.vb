@@ -392,7 +392,7 @@ Partial Public Class NTSXXCMAI
             dcCmai.Filter = ""
             dcInvio.Filter = ""
             If grInvio.Visible Then
-                Call grvCmai_NTSFocusedRowChanged(grvInvio, Nothing)
+                Call grvInvio_NTSFocusedRowChanged(grvInvio, Nothing)
             Else
                 Call grvCmai_NTSFocusedRowChanged(grvCmai, Nothing)
             End If

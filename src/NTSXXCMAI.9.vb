@@ -259,7 +259,7 @@ Partial Public Class NTSXXCMAI
 
     End Sub
 
-    Public Overridable Sub tlbSelezionaTutto_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbSelezionaTutto.ItemClick
+    Public Overridable Sub tlbSelezionaTutto_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbSelezionaTutto.ItemClick, tlbSeleziona.ItemClick
         Dim row As Integer = 0
 
         Try
@@ -280,7 +280,7 @@ Partial Public Class NTSXXCMAI
 
     End Sub
 
-    Public Overridable Sub tlbDeselezionaTutto_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbDeselezionaTutto.ItemClick
+    Public Overridable Sub tlbDeselezionaTutto_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbDeselezionaTutto.ItemClick, tlbDeseleziona.ItemClick
         Dim row As Integer = 0
 
         Try
@@ -300,7 +300,7 @@ Partial Public Class NTSXXCMAI
 
     End Sub
 
-    Public Overridable Sub tlbRispondi_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbRispondi.ItemClick
+    Public Overridable Sub tlbRispondi_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbRispondi.ItemClick, tlbRisp.ItemClick
         Dim cDataIns As New CLE__CLDP
         Dim strBody As String = ""
 
@@ -346,7 +346,7 @@ Partial Public Class NTSXXCMAI
 
     End Sub
 
-    Public Overridable Sub tlbRispondiATutti_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbRispondiATutti.ItemClick
+    Public Overridable Sub tlbRispondiATutti_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbRispondiATutti.ItemClick, tlbRispTutti.ItemClick
         Dim cDataIns As New CLE__CLDP
 
         Try
@@ -382,7 +382,7 @@ Partial Public Class NTSXXCMAI
 
     End Sub
 
-    Public Overridable Sub tlbInoltra_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbInoltra.ItemClick
+    Public Overridable Sub tlbInoltra_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbInoltra.ItemClick, tlbInoltr.ItemClick
         Dim cDataIns As New CLE__CLDP
 
         Try

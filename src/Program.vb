@@ -2,13 +2,16 @@
 ''' The start, the host's part only: application and menu of the host stand-in (its plain login),
 ''' a child window with the mail control docked in it.
 ''' </summary>
-Module Program
+Public Module Program
 
   <STAThread>
   Sub Main()
     Application.EnableVisualStyles()
+    Application.Run(ApriPosta(New CLE__APP))
+  End Sub
 
-    Dim oApp As New CLE__APP
+  ' The child window of the application oApp with the mail control, started when the window shows.
+  Public Function ApriPosta(ByVal oApp As CLE__APP) As FRM__CHIL
     Dim oMenu As New CLE__MENU(oApp)
 
     Dim frm As New FRM__CHIL
@@ -21,10 +24,10 @@ Module Program
     Dim ctlCmai As New NTSXXCMAI
     ctlCmai.Dock = DockStyle.Fill
     frm.Controls.Add(ctlCmai)
-    ' After the control is in the window: NTSSetParam finds its window with FindForm.
-    ctlCmai.NTSSetParam(oMenu, "", "BNXXCMAI", Nothing)
-
-    Application.Run(frm)
-  End Sub
+    ' When the window first shows (NTSSetParam finds it with FindForm, and the preview only loads
+    ' in a visible window).
+    AddHandler frm.ActivatedFirst, Sub() ctlCmai.NTSSetParam(oMenu, "", "BNXXCMAI", Nothing)
+    Return frm
+  End Function
 
 End Module

@@ -88,6 +88,7 @@ Namespace Global.DevExpress.XtraGrid
     Inherits DataGridView
     Friend View As GridView
     Private bUser As Boolean
+    Private nReset As Integer
 
     Public Sub New()
       AutoGenerateColumns = False
@@ -98,14 +99,21 @@ Namespace Global.DevExpress.XtraGrid
       MultiSelect = False
       BackgroundColor = SystemColors.Window
       Dock = DockStyle.Fill
+      AddHandler Rows.CollectionChanged, Sub(s, e) If e.Action = System.ComponentModel.CollectionChangeAction.Refresh Then nReset += 1
     End Sub
 
-    ' A row change asked by the user passes through the view's BeforeLeaveRow first.
+    ' A row change asked by the user passes through the view's BeforeLeaveRow first. When the
+    ' handlers reset the rows (Mono resets them at every AcceptChanges), the move is made afterwards.
     Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
       If bUser AndAlso View IsNot Nothing AndAlso CurrentCellAddress.Y >= 0 AndAlso rowIndex <> CurrentCellAddress.Y Then
         bUser = False
         If IsCurrentCellInEditMode AndAlso Not EndEdit() Then Return False
+        Dim nPrima As Integer = nReset
         If Not View.LeaveRow() Then Return False
+        If nReset <> nPrima Then
+          BeginInvoke(New MethodInvoker(Sub() If rowIndex < RowCount AndAlso columnIndex < ColumnCount Then CurrentCell = Me(columnIndex, rowIndex)))
+          Return False
+        End If
       End If
       Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
     End Function
