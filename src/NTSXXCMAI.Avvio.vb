@@ -165,7 +165,10 @@ Partial Public Class NTSXXCMAI
       tlbEliminaCondivisione.Visible = bPropria
       tlbSincImap.Visible = bImap
 
-      NTSShowContextMenuCartella()
+      ' No menu when no item applies (e.g. read-only folders, the operator node).
+      If tlbSvuotaCestino.Visible OrElse tlbNewDir.Visible OrElse tlbRinominaCart.Visible OrElse tlbCondividi.Visible OrElse bImap Then
+        NTSShowContextMenuCartella()
+      End If
     Catch ex As Exception
       Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     End Try
