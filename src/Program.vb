@@ -2,7 +2,7 @@
 ''' The start, the host's part only: application and menu of the host stand-in (its plain login),
 ''' a child window with the mail control docked in it.
 ''' </summary>
-Module Program
+Public Module Program
 
   <STAThread>
   Sub Main()
@@ -10,7 +10,15 @@ Module Program
 
     Dim oApp As New CLE__APP
     Dim oMenu As New CLE__MENU(oApp)
+    Application.Run(ApriPosta(oMenu))
+  End Sub
 
+  ''' <summary>
+  ''' The host's child window with the mail control docked in it, set up for the operator and
+  ''' company of oMenu.
+  ''' </summary>
+  Public Function ApriPosta(ByRef oMenu As CLE__MENU) As FRM__CHIL
+    Dim oApp As CLE__APP = oMenu.oApp
     Dim frm As New FRM__CHIL
     frm.Init(oMenu, Nothing, oApp.Ditta)
     frm.Text = "Posta elettronica - " & oApp.User.Nome & " - " & oApp.Ditta
@@ -23,8 +31,7 @@ Module Program
     frm.Controls.Add(ctlCmai)
     ' After the control is in the window: NTSSetParam finds its window with FindForm.
     ctlCmai.NTSSetParam(oMenu, "", "BNXXCMAI", Nothing)
-
-    Application.Run(frm)
-  End Sub
+    Return frm
+  End Function
 
 End Module

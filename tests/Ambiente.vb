@@ -30,4 +30,22 @@ Public Module Ambiente
     oApp.DbExec("INSERT INTO emailacc (codditt, em_opnome, em_email, em_tipo, em_server, em_porta, em_utente, em_password) VALUES (@p0, @p1, @p2, @p3, '127.0.0.1', @p4, @p2, 'secret')",
                 If(strDitta, oApp.Ditta), oApp.User.Nome, strEmail, strTipo, If(strTipo = "IMAP", 10143, 10110))
   End Sub
+
+  ' The entity created by name and initialised as NTSXXCMAI.NTSSetParam creates it.
+  Public Function NuovaEntity(ByVal oApp As CLE__APP) As CLEXXCMAI
+    Dim Obj As Object = Nothing
+    Dim strErr As String = ""
+    Assert.True(CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNXXCMAI", "BEXXCMAI", Obj, strErr, False, "", ""), strErr)
+    Dim oCle As CLEXXCMAI = CType(Obj, CLEXXCMAI)
+    Assert.True(oCle.Init(oApp, Nothing, Nothing, "Visualizzazione e-mail", False, "", ""))
+    Return oCle
+  End Function
+
+  ' Opens the mail window as Program.Main does and returns the control in it, shown and laid out.
+  Public Function ApriPosta(ByVal oApp As CLE__APP) As NTSXXCMAI
+    Dim frm As FRM__CHIL = Program.ApriPosta(New CLE__MENU(oApp))
+    frm.Show()
+    Application.DoEvents()
+    Return frm.Controls.OfType(Of NTSXXCMAI).First
+  End Function
 End Module
