@@ -134,10 +134,11 @@ Namespace Global.DevExpress.XtraBars
 
     Protected Sub UpdateShown()
       For Each t As ToolStripItem In Shown
+        t.Visible = _visible
+        If TypeOf t Is ToolStripSeparator Then Continue For
         t.Text = _caption
         t.Image = _glyph
         t.Enabled = _enabled
-        t.Visible = _visible
         t.ToolTipText = If(String.IsNullOrEmpty(Hint), _caption, Hint)
         If TypeOf t Is ToolStripButton Then CType(t, ToolStripButton).Checked = IsChecked
         If TypeOf t Is ToolStripMenuItem AndAlso SubLinks Is Nothing Then CType(t, ToolStripMenuItem).Checked = IsChecked
@@ -155,7 +156,11 @@ Namespace Global.DevExpress.XtraBars
         AddHandler t.Click, Sub() OnItemClick()
       End If
       t.DisplayStyle = ToolStripItemDisplayStyle.ImageAndText
-      If Alignment = BarItemLinkAlignment.Right Then t.Alignment = ToolStripItemAlignment.Right
+      Return Track(t)
+    End Function
+
+    Private Function Track(ByVal t As ToolStripItem) As ToolStripItem
+      t.Tag = Me
       Shown.Add(t)
       UpdateShown()
       Return t
@@ -172,10 +177,9 @@ Namespace Global.DevExpress.XtraBars
     Friend Shared Sub AddLinks(ByVal items As ToolStripItemCollection, ByVal links As List(Of LinkPersistInfo), ByVal bInMenu As Boolean)
       For Each l As LinkPersistInfo In links
         If l.Item Is Nothing Then Continue For
-        If l.BeginGroup AndAlso items.Count > 0 Then items.Add(New ToolStripSeparator)
-        Dim t As ToolStripItem = l.Item.CreateShown(bInMenu)
-        t.Tag = l.Item
-        items.Add(t)
+        ' The separator is shown and hidden with its item.
+        If l.BeginGroup AndAlso items.Count > 0 Then items.Add(l.Item.Track(New ToolStripSeparator))
+        items.Add(l.Item.CreateShown(bInMenu))
       Next
     End Sub
   End Class
@@ -214,7 +218,8 @@ Namespace Global.DevExpress.XtraBars
   End Class
 
   ' Shows its bars as tool strips docked at the top of Form (built at EndInit, or when Form is
-  ' set outside BeginInit/EndInit) and runs the items' shortcuts for keys pressed on that form.
+  ' set outside BeginInit/EndInit), wrapping onto more rows where one is too short (Mono draws
+  ' overflowing items over the others), and runs the items' shortcuts for keys pressed on that form.
   Public Class BarManager
     Inherits Component
     Implements ISupportInitialize
@@ -254,7 +259,8 @@ Namespace Global.DevExpress.XtraBars
       Next
       For Each b As Bar In Bars
         If b.Strip IsNot Nothing Then Continue For
-        b.Strip = New ToolStrip With {.Dock = DockStyle.Top, .GripStyle = ToolStripGripStyle.Hidden, .Text = b.Text, .ShowItemToolTips = True}
+        b.Strip = New ToolStrip With {.Dock = DockStyle.Top, .GripStyle = ToolStripGripStyle.Hidden, .Text = b.Text, .ShowItemToolTips = True,
+                                      .LayoutStyle = ToolStripLayoutStyle.Flow}
         BarItem.AddLinks(b.Strip.Items, b.LinksPersistInfo, False)
         _form.Controls.Add(b.Strip)
       Next
@@ -293,13 +299,20 @@ Namespace Global.DevExpress.XtraBars
         Dim c As Control = Control.FromChildHandle(m.HWnd)
         If c Is Nothing Then Return False
         Dim frm As Form = c.FindForm()
+        If frm Is Nothing Then Return False
         Dim k As Keys = CType(CInt(m.WParam.ToInt64() And &HFFFF), Keys) Or Control.ModifierKeys
         Dim lst() As BarManager
         SyncLock Managers
           lst = Managers.ToArray()
         End SyncLock
         For Each bm As BarManager In lst
-          If bm.RunShortcut(frm, k) Then Return True
+          If bm._form IsNot Nothing AndAlso bm._form.IsDisposed Then
+            SyncLock Managers
+              Managers.Remove(bm)
+            End SyncLock
+          ElseIf bm.RunShortcut(frm, k) Then
+            Return True
+          End If
         Next
         Return False
       End Function

@@ -1,5 +1,4 @@
-' Stand-in for the control library's DevExpress.XtraGrid: a grid control showing and editing its DataSource
-' through a DataGridView, with the view, columns, format conditions and events the project uses.
+' Stand-in for the control library's DevExpress.XtraGrid: the grid shows and edits its DataSource through a DataGridView.
 Imports System.ComponentModel
 Imports DevExpress.Utils
 Imports DevExpress.XtraGrid.Columns
@@ -110,6 +109,7 @@ Namespace Global.DevExpress.XtraGrid
       Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
     End Function
 
+    ' A right click first focuses the row under the pointer (for the context menus).
     Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
       bUser = True
       Try
@@ -232,9 +232,18 @@ Namespace Global.DevExpress.XtraGrid.Columns
     Protected Friend Overridable Sub FormatCell(ByVal e As DataGridViewCellFormattingEventArgs)
     End Sub
 
-    ' The value a click on a check box cell writes in place of v.
+    ' The value to store for v, just written by the cell's editor.
+    Protected Friend Overridable Function ParseEditedValue(ByVal v As Object) As Object
+      Return v
+    End Function
+
+    ' Whether a check box cell with value v is checked, and the value a click writes in its place.
+    Protected Friend Overridable Function IsCheckedValue(ByVal v As Object) As Boolean
+      Return TypeOf v Is Boolean AndAlso CBool(v)
+    End Function
+
     Protected Friend Overridable Function ToggleValue(ByVal v As Object) As Object
-      Return Not (TypeOf v Is Boolean AndAlso CBool(v))
+      Return Not IsCheckedValue(v)
     End Function
   End Class
 
@@ -291,10 +300,14 @@ Namespace Global.DevExpress.XtraGrid.Views.Base
     Friend Overridable Sub Refresh()
     End Sub
 
+    Friend bInInit As Boolean
+
     Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+      bInInit = True
     End Sub
 
     Public Sub EndInit() Implements ISupportInitialize.EndInit
+      bInInit = False
       Refresh()
     End Sub
 
@@ -401,6 +414,7 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
       Dim d As GridGrid = g.Grid
       d.View = Me
       AddHandler d.CellFormatting, AddressOf Dgv_CellFormatting
+      AddHandler d.CellEndEdit, AddressOf Dgv_CellEndEdit
       AddHandler d.CellBeginEdit, AddressOf Dgv_CellBeginEdit
       AddHandler d.CurrentCellChanged, Sub(s, e) CheckFocus()
       AddHandler d.CellMouseClick, Sub(s, e) If e.Button = MouseButtons.Left Then ToggleCheck(e.ColumnIndex, e.RowIndex)
@@ -435,7 +449,7 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
     ' Builds the grid's columns again from Columns, in VisibleIndex order.
     Friend Sub SyncColumns()
       Dim d As GridGrid = Dgv
-      If d Is Nothing Then Exit Sub
+      If d Is Nothing OrElse bInInit Then Exit Sub
       Dim ordered As List(Of GridColumn) = Columns.OrderBy(Function(c) If(c.Visible AndAlso c.VisibleIndex >= 0, c.VisibleIndex, Integer.MaxValue)).ToList()
       bSync = True
       Try
@@ -503,15 +517,24 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
       If gc Is Nothing OrElse Not IsCellEditable(gc, RowViewAt(e.RowIndex)) Then e.Cancel = True
     End Sub
 
-    ' Check box cells are drawn here from their formatted value (Mono draws only Boolean values)
-    ' and toggled here (their grid column is read-only), writing the column's value to the row.
+    ' Mono raises no CellParsing: an edited value is put right here.
+    Private Sub Dgv_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+      Dim gc As GridColumn = ColumnAt(e.ColumnIndex)
+      Dim drv As DataRowView = RowViewAt(e.RowIndex)
+      If gc Is Nothing OrElse drv Is Nothing OrElse Not drv.Row.Table.Columns.Contains(gc.FieldName) Then Exit Sub
+      Dim v As Object = gc.ParseEditedValue(drv(gc.FieldName))
+      If Not Equals(v, drv(gc.FieldName)) Then drv(gc.FieldName) = v
+    End Sub
+
+    ' Check box cells are drawn here from the column's checked value (Mono draws only Boolean
+    ' values and ignores the formatted one) and toggled here (their grid column is read-only), writing the column's value to the row.
     Private Sub Dgv_CellPainting(ByVal sender As Object, ByVal e As DataGridViewCellPaintingEventArgs)
       If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Exit Sub
       RaiseCustomDrawCell(New RowCellCustomDrawEventArgs)
       If Not TypeOf Dgv.Columns(e.ColumnIndex) Is DataGridViewCheckBoxColumn Then Exit Sub
       e.Paint(e.ClipBounds, e.PaintParts And Not DataGridViewPaintParts.ContentForeground)
       Dim pt As New Point(e.CellBounds.X + (e.CellBounds.Width - 13) \ 2, e.CellBounds.Y + (e.CellBounds.Height - 13) \ 2)
-      Dim bChecked As Boolean = TypeOf e.FormattedValue Is Boolean AndAlso CBool(e.FormattedValue)
+      Dim bChecked As Boolean = ColumnAt(e.ColumnIndex) IsNot Nothing AndAlso ColumnAt(e.ColumnIndex).IsCheckedValue(e.Value)
       CheckBoxRenderer.DrawCheckBox(e.Graphics, pt, If(bChecked, VisualStyles.CheckBoxState.CheckedNormal, VisualStyles.CheckBoxState.UncheckedNormal))
       e.Handled = True
     End Sub
@@ -549,8 +572,14 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
     End Function
 
     Protected Overridable Function CanLeaveRow() As Boolean
+      PostEditor()
       Return RaiseBeforeLeaveRow()
     End Function
+
+    ' Writes a value still in the cell's editor to the row.
+    Protected Sub PostEditor()
+      If Dgv IsNot Nothing AndAlso Dgv.IsCurrentCellInEditMode Then Dgv.EndEdit()
+    End Sub
 
     Protected Overridable Sub OnFocusChanged(ByVal bRowChanged As Boolean)
     End Sub

@@ -46,7 +46,9 @@ Public Class NTSGridView
   Public Sub NTSNuovo(ByVal strParam As String)
     If Not NTSAllowInsert OrElse DataBinding Is Nothing Then Exit Sub
     If RowCount > 0 AndAlso Not CanLeaveRow() Then Exit Sub
-    DataBinding.AddNew()
+    Dim o As Object = DataBinding.AddNew()
+    ' Mono's BindingSource.AddNew leaves Position where it was.
+    DataBinding.Position = DataBinding.IndexOf(o)
     ShowFocusedRow(True)
   End Sub
 
@@ -54,18 +56,22 @@ Public Class NTSGridView
     Dim drv As DataRowView = RigaCorrente(bs)
     If Not NTSAllowDelete OrElse drv Is Nothing Then Return False
     If bChiedi AndAlso Chiedi(If(strMsg, "Cancellare la riga corrente?"), False) <> DialogResult.Yes Then Return False
+    Dim nPos As Integer = bs.Position
     If drv.IsNew Then
       bs.CancelEdit()
     Else
       drv.CancelEdit()
       drv.Delete()
     End If
+    ' The row that takes the deleted one's place gets the focus.
+    If bs.Count > 0 Then bs.Position = Math.Min(nPos, bs.Count - 1)
     Return True
   End Function
 
   ' Abort when nothing changed; else Yes (without asking when bSenzaChiedere), No or Cancel.
   ' On Yes the edit of the row is ended, unless a required column is empty (then Cancel).
   Public Function NTSSalvaRigaCorrente(ByVal bs As BindingSource, ByVal bHasChanges As Boolean, ByVal bSenzaChiedere As Boolean) As DialogResult
+    PostEditor()
     Dim drv As DataRowView = RigaCorrente(bs)
     If Not bHasChanges AndAlso Not (drv IsNot Nothing AndAlso RigaModificata(drv)) Then Return DialogResult.Abort
     Dim risp As DialogResult = If(bSenzaChiedere, DialogResult.Yes, Chiedi("Salvare le modifiche apportate?", True))
@@ -87,6 +93,7 @@ Public Class NTSGridView
   ' False when there is no current row, it has no changes or the user says no; else the
   ' pending edit is dropped and After rejects what is left of the row's changes.
   Public Function NTSRipristinaRigaCorrenteBefore(ByVal bs As BindingSource, ByVal bChiedi As Boolean) As Boolean
+    PostEditor()
     Dim drv As DataRowView = RigaCorrente(bs)
     If drv Is Nothing OrElse Not RigaModificata(drv) Then Return False
     If bChiedi AndAlso Chiedi("Ripristinare i valori originali della riga corrente?", False) <> DialogResult.Yes Then Return False
@@ -106,11 +113,14 @@ Public Class NTSGridView
     Return TryCast(bs.Current, DataRowView)
   End Function
 
+  ' New, or a value differs from the stored one (an edit ended without changes leaves a row Modified).
   Private Shared Function RigaModificata(ByVal drv As DataRowView) As Boolean
-    If drv.IsNew OrElse drv.Row.RowState <> DataRowState.Unchanged Then Return True
-    If Not drv.Row.HasVersion(DataRowVersion.Proposed) Then Return False
-    For Each c As DataColumn In drv.Row.Table.Columns
-      If Not Equals(drv.Row(c, DataRowVersion.Proposed), drv.Row(c, DataRowVersion.Current)) Then Return True
+    Dim r As DataRow = drv.Row
+    If drv.IsNew OrElse r.RowState = DataRowState.Added Then Return True
+    Dim verPrima As DataRowVersion = If(r.HasVersion(DataRowVersion.Original), DataRowVersion.Original, DataRowVersion.Current)
+    Dim verOra As DataRowVersion = If(r.HasVersion(DataRowVersion.Proposed), DataRowVersion.Proposed, DataRowVersion.Current)
+    For Each c As DataColumn In r.Table.Columns
+      If Not Equals(r(c, verOra), r(c, verPrima)) Then Return True
     Next
     Return False
   End Function
@@ -251,24 +261,40 @@ Public Class NTSGridColumn
     End Select
   End Function
 
-  ' Check cells show whether the value is the checked one; combo cells show the display text.
+  ' Check cells show whether the value is the checked one; combo cells show the display text
+  ' of their value, and an edited one stores the value again (Mono's combo cell does neither).
   Protected Overrides Sub FormatCell(ByVal e As DataGridViewCellFormattingEventArgs)
     If strTipo = "CHK" Then
-      e.Value = (Convert.ToString(e.Value) = strCheck)
+      e.Value = IsCheckedValue(e.Value)
       e.FormattingApplied = True
-    ElseIf strTipo = "CMB" AndAlso dttCombo IsNot Nothing Then
-      For Each r As DataRow In dttCombo.Rows
-        If Convert.ToString(r(strComboValue)) = Convert.ToString(e.Value) Then
-          e.Value = Convert.ToString(r(strComboDisplay))
-          e.FormattingApplied = True
-          Exit For
-        End If
-      Next
+    ElseIf strTipo = "CMB" Then
+      Dim r As DataRow = RigaCombo(strComboValue, e.Value)
+      If r IsNot Nothing Then
+        e.Value = Convert.ToString(r(strComboDisplay))
+        e.FormattingApplied = True
+      End If
     End If
   End Sub
 
+  Protected Overrides Function ParseEditedValue(ByVal v As Object) As Object
+    Dim r As DataRow = If(strTipo = "CMB", RigaCombo(strComboDisplay, v), Nothing)
+    Return If(r Is Nothing, v, r(strComboValue))
+  End Function
+
+  Private Function RigaCombo(ByVal strCol As String, ByVal v As Object) As DataRow
+    If dttCombo Is Nothing Then Return Nothing
+    For Each r As DataRow In dttCombo.Rows
+      If Convert.ToString(r(strCol)) = Convert.ToString(v) Then Return r
+    Next
+    Return Nothing
+  End Function
+
+  Protected Overrides Function IsCheckedValue(ByVal v As Object) As Boolean
+    Return If(strTipo = "CHK", Convert.ToString(v) = strCheck, MyBase.IsCheckedValue(v))
+  End Function
+
   Protected Overrides Function ToggleValue(ByVal v As Object) As Object
     If strTipo <> "CHK" Then Return MyBase.ToggleValue(v)
-    Return If(Convert.ToString(v) = strCheck, strUnCheck, strCheck)
+    Return If(IsCheckedValue(v), strUnCheck, strCheck)
   End Function
 End Class
