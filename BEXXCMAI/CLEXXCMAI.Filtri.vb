@@ -2,6 +2,7 @@
 Partial Public Class CLEXXCMAI
 
   Public bNoCartelle As Boolean
+  ' Addresses of the filter, lower case, separated by ";" (ComponiFiltro*); "" = no address filter.
   Public strFiltroEmail As String = ""
   Public strTipoFiltro As String = ""
   Public strCod As String = ""
@@ -9,33 +10,193 @@ Partial Public Class CLEXXCMAI
   Public strSerie As String = ""
   Public lAnno, lNum, lVers, lRata, lAtt, lChia, lContr, lOppo, lCampagna, lConto As Integer
 
+  ' The DataSet of the last list load: RicercaVeloce searches among its rows.
+  Public dsEmail As DataSet
+
+  ' Columns of both lists (own.md 1.3), received-list names; the sent list gets emi_/xxi_/edai_.
+  Private Shared ReadOnly arColonneEmail() As String = {"em_id", "codditt", "em_mailserver", "em_cartella", "em_idmsgserver", "em_letta", "em_prior",
+    "em_mitt", "em_nomemitt", "em_oggetto", "em_dtorsent", "em_inoltrrepl", "em_tipork", "em_serie", "em_anno", "em_numord", "em_vers", "em_codcrac",
+    "em_codoppo", "em_ogprogr", "em_opmitt", "em_leadmitt"}
+
+  ' SELECT of the list (table EMAILS when bCmai, else EMAILSI) over the mail the operator @p0 can read:
+  ' his own mailboxes, and the folders shared with him (subfolders too when @p1); eda_readonly "N" for
+  ' his own mail, else that of the nearest share. strWhere adds conditions on e (emails).
+  Private Function QueryListaEmail(ByVal bCmai As Boolean, ByVal strWhere As String) As String
+    Dim p As String = IIf(bCmai, "", "i").ToString
+    Dim sb As New System.Text.StringBuilder("SELECT ")
+    For Each strCol As String In arColonneEmail
+      sb.Append("e." & strCol & IIf(strCol.StartsWith("em_"), " AS em" & p & strCol.Substring(2), "").ToString & ", ")
+    Next
+    sb.Append("'N'::varchar AS xx" & p & "_sel, e.em_dest AS xx" & p & "_dest, e.em_nomedest AS xx" & p & "_nomedest, " &
+              "CASE WHEN EXISTS (SELECT 1 FROM emailall x WHERE x.em_id = e.em_id) THEN 'S' ELSE 'N' END AS xx" & p & "_all, " &
+              "r.ro AS eda" & p & "_readonly FROM emails e CROSS JOIN LATERAL (SELECT CASE WHEN EXISTS (SELECT 1 FROM emailacc a " &
+              "WHERE a.em_opnome = @p0 AND a.em_email = e.em_mailserver AND a.codditt = e.codditt) THEN 'N' ELSE " &
+              "(SELECT g.eda_readonly FROM emaildac g WHERE g.eda_operat = @p0 AND g.eda_mailserver = e.em_mailserver " &
+              "AND (g.eda_cartella = e.em_cartella OR (@p1 AND left(e.em_cartella, length(g.eda_cartella) + 1) = g.eda_cartella || '\')) " &
+              "ORDER BY length(g.eda_cartella) DESC LIMIT 1) END::varchar AS ro) r WHERE r.ro IS NOT NULL" & strWhere & " ORDER BY e.em_dtorsent DESC, e.em_id DESC")
+    Return sb.ToString
+  End Function
+
+  ' Addresses of a text ("a@x.it; b@y.it"), lower case, added to ar once each.
+  Private Shared Sub AggiungiIndirizzi(ByVal ar As List(Of String), ByVal strTesto As String)
+    For Each s As String In CStr(strTesto & "").ToLower.Split(New Char() {";"c, ","c, " "c}, StringSplitOptions.RemoveEmptyEntries)
+      If s.Contains("@") AndAlso Not ar.Contains(s) Then ar.Add(s)
+    Next
+  End Sub
+
+  ' The search list: the folders of dtCartelle (codditt, em_mailserver, em_cartella from the tree), or every
+  ' folder the operator can read when bNoCartelle or dtCartelle is empty; the period lUltimiMesi; the
+  ' address / lead / account / operator filter; the document filter.
   Public Overridable Function CaricaEmailDaCerca(ByRef dtCartelle As DataTable, ByRef ds As DataSet, ByVal bCmai As Boolean) As Boolean
-    Return False ' [filters]
+    Try
+      Dim args As New List(Of Object) From {oApp.User.Nome, bCondividiSottocartelle}
+      Dim sb As New System.Text.StringBuilder
+      Dim P = Function(o As Object) As String
+                args.Add(o)
+                Return "@p" & (args.Count - 1)
+              End Function
+
+      If Not bNoCartelle AndAlso dtCartelle IsNot Nothing AndAlso dtCartelle.Rows.Count > 0 Then
+        Dim arMail As New List(Of String), arCart As New List(Of String)
+        For Each dr As DataRow In dtCartelle.Rows
+          arMail.Add(NTSCStr(dr("em_mailserver")))
+          arCart.Add(NTSCStr(dr("em_cartella")))
+        Next
+        sb.Append(" AND (e.em_mailserver, e.em_cartella) IN (SELECT * FROM unnest(" & P(arMail.ToArray) & "::text[], " & P(arCart.ToArray) & "::text[]))")
+      End If
+
+      If lUltimiMesi < 9999 Then sb.Append(" AND e.em_dtorsent >= now() - make_interval(months => " & P(lUltimiMesi) & ")")
+
+      ' Address filter: sender, To or Cc holds one of the addresses; for a lead also the mail linked to it.
+      Dim arInd As New List(Of String)
+      AggiungiIndirizzi(arInd, strFiltroEmail)
+      Dim arCod() As String = CStr(strCod & "").Split("|"c)
+      Select Case CStr(strTipoFiltro & "").ToLower
+        Case "email", "lead", "conto"
+          If arInd.Count > 0 Then
+            sb.Append(" AND (regexp_split_to_array(lower(e.em_mitt || ';' || e.em_dest || ';' || e.em_cc), '[;,<>\s]+') && " & P(arInd.ToArray) & "::text[]")
+            If strTipoFiltro.ToLower = "lead" AndAlso arCod.Length = 2 Then
+              sb.Append(" OR (e.em_leadmitt = " & P(NTSCInt(arCod(0))) & " AND e.codditt = " & P(arCod(1)) & ")")
+            End If
+            sb.Append(")")
+          End If
+        Case "operatore"
+          If CStr(strCod & "").Trim <> "" Then sb.Append(" AND e.em_opmitt = " & P(strCod.Trim))
+      End Select
+
+      ' Document filter: the code's link column; 0 / blank fields are any value.
+      Dim Campo = Sub(strCampo As String, lVal As Integer, bQualsiasi As Boolean)
+                    If lVal <> 0 Then
+                      sb.Append(" AND e." & strCampo & " = " & P(lVal))
+                    ElseIf bQualsiasi Then
+                      sb.Append(" AND e." & strCampo & " <> 0")
+                    End If
+                  End Sub
+      Select Case CStr(strTipoRk & "").Trim
+        Case "", "-"
+        Case "^" : Campo("em_codcrac", lAtt, True)
+        Case "'" : Campo("em_codoppo", lOppo, True)
+        Case "=" : Campo("em_codcamp", lCampagna, True)
+        Case "§" : Campo("em_numcontr", lContr, True)
+        Case "*" : Campo("em_codchia", lChia, True)
+        Case Else
+          sb.Append(" AND e.em_tipork = " & P(strTipoRk.Trim))
+          If CStr(strSerie & "").Trim <> "" Then sb.Append(" AND e.em_serie = " & P(strSerie.Trim))
+          Campo("em_anno", lAnno, False)
+          Campo("em_numord", lNum, False)
+          If strTipoRk.Trim = "!" Then Campo("em_vers", lVers, False)
+          If strTipoRk.Trim = "@" Then
+            Campo("em_numrata", lRata, False)
+            Campo("em_conto", lConto, False)
+          End If
+      End Select
+
+      RiempiTabella(ds, IIf(bCmai, "EMAILS", "EMAILSI").ToString, QueryListaEmail(bCmai, sb.ToString), args.ToArray)
+      dsEmail = ds
+      Return True
+    Catch ex As Exception
+      Return Errore(ex)
+    End Try
   End Function
 
   Public Overridable Function ComponiFiltroSingolo(ByVal strEmail As String) As Boolean
-    Return False ' [filters]
+    Dim arInd As New List(Of String)
+    AggiungiIndirizzi(arInd, strEmail)
+    strFiltroEmail = String.Join(";", arInd)
+    Return True
   End Function
 
+  ' Org-chart contacts (organig) of a lead / of an account of the company.
   Public Overridable Function LeadInOrganig(ByVal strDitta As String, ByVal lLead As Integer, ByRef dt As DataTable) As Boolean
-    Return False ' [filters]
-  End Function
-
-  Public Overridable Function ComponiFiltroMultiploLead(ByRef dtLead As DataTable, ByRef dtOrg As DataTable) As Boolean
-    Return False ' [filters]
+    Try
+      Riempi(dt, "SELECT codditt, og_progr, og_descont, og_email FROM organig WHERE codditt = @p0 AND og_codlead = @p1 ORDER BY og_progr", strDitta & "", lLead)
+      Return True
+    Catch ex As Exception
+      Return Errore(ex)
+    End Try
   End Function
 
   Public Overridable Function ContoInOrganig(ByVal strDitta As String, ByVal lConto As Integer, ByRef dt As DataTable) As Boolean
-    Return False ' [filters]
+    Try
+      Riempi(dt, "SELECT codditt, og_progr, og_descont, og_email FROM organig WHERE codditt = @p0 AND og_conto = @p1 ORDER BY og_progr", strDitta & "", lConto)
+      Return True
+    Catch ex As Exception
+      Return Errore(ex)
+    End Try
+  End Function
+
+  ' strFiltroEmail = the e-mail of the lead (LEADS row) / account (ANAGRACF row) and of its contacts.
+  Public Overridable Function ComponiFiltroMultiploLead(ByRef dtLead As DataTable, ByRef dtOrg As DataTable) As Boolean
+    Return ComponiFiltroMultiplo(dtLead, "le_email", dtOrg)
   End Function
 
   Public Overridable Function ComponiFiltroMultiploConto(ByRef dtConto As DataTable, ByRef dtOrg As DataTable) As Boolean
-    Return False ' [filters]
+    Return ComponiFiltroMultiplo(dtConto, "an_email", dtOrg)
   End Function
 
+  Private Function ComponiFiltroMultiplo(ByVal dt As DataTable, ByVal strColonna As String, ByVal dtOrg As DataTable) As Boolean
+    Dim arInd As New List(Of String)
+    For Each dr As DataRow In dt.Rows
+      AggiungiIndirizzi(arInd, NTSCStr(dr(strColonna)))
+    Next
+    If dtOrg IsNot Nothing Then
+      For Each dr As DataRow In dtOrg.Rows
+        AggiungiIndirizzi(arInd, NTSCStr(dr("og_email")))
+      Next
+    End If
+    strFiltroEmail = String.Join(";", arInd)
+    Return True
+  End Function
+
+  ' strFiltro = a row filter of the loaded list (EMAILS, or EMAILSI when not bCmai): "em_id IN (...)" of the
+  ' rows whose subject, text or attachment names (as ticked) hold strTesto; "em_id = -1" when none does;
+  ' "" when nothing is ticked.
   Public Overridable Function RicercaVeloce(ByVal strTesto As String, ByVal bOggetto As Boolean, ByVal bMessaggio As Boolean, ByVal bNomeAllegato As Boolean,
                                             ByRef strFiltro As String, ByVal bCmai As Boolean) As Boolean
-    Return False ' [filters]
+    Try
+      strFiltro = ""
+      If Not (bOggetto OrElse bMessaggio OrElse bNomeAllegato) Then Return True
+      Dim arId As New List(Of Integer)
+      Dim strTabella As String = IIf(bCmai, "EMAILS", "EMAILSI").ToString
+      If dsEmail IsNot Nothing AndAlso dsEmail.Tables.Contains(strTabella) Then
+        For Each dr As DataRow In dsEmail.Tables(strTabella).Rows
+          If dr.RowState <> DataRowState.Deleted Then arId.Add(NTSCInt(dr(IIf(bCmai, "em_id", "emi_id").ToString)))
+        Next
+      End If
+      Dim strTrova As String = "%" & CStr(strTesto & "").Trim.Replace("\", "\\").Replace("%", "\%").Replace("_", "\_") & "%"
+      Dim dt As DataTable = oApp.DbFill("SELECT e.em_id FROM emails e WHERE e.em_id = ANY(@p0) AND ((@p1 AND e.em_oggetto ILIKE @p4) " &
+                                        "OR (@p2 AND e.em_testo ILIKE @p4) OR (@p3 AND EXISTS (SELECT 1 FROM emailall a WHERE a.em_id = e.em_id " &
+                                        "AND a.eal_nome ILIKE @p4))) ORDER BY e.em_id", arId.ToArray, bOggetto, bMessaggio, bNomeAllegato, strTrova)
+      If dt.Rows.Count = 0 Then
+        strFiltro = "em_id = -1"
+      Else
+        strFiltro = "em_id IN (" & String.Join(", ", dt.Rows.Cast(Of DataRow).Select(Function(dr) CStr(dr(0)))) & ")"
+      End If
+      Return True
+    Catch ex As Exception
+      strFiltro = ""
+      Return Errore(ex)
+    End Try
   End Function
 
 End Class

@@ -177,6 +177,18 @@ Public Class NTSComboBox
   Public Sub NTSSetParam(ByVal strDescr As String)
   End Sub
 
+  ' Between DataSource and ValueMember the value is the whole row: the change is raised once ValueMember is set
+  ' (Mono's ValueMember does not raise it).
+  Protected Overrides Sub OnSelectedValueChanged(ByVal e As EventArgs)
+    If DataSource IsNot Nothing AndAlso ValueMember = "" Then Exit Sub
+    MyBase.OnSelectedValueChanged(e)
+  End Sub
+
+  Protected Overrides Sub OnValueMemberChanged(ByVal e As EventArgs)
+    MyBase.OnValueMemberChanged(e)
+    OnSelectedValueChanged(e)
+  End Sub
+
   Public Sub NTSBindField(ByVal bs As BindingSource)
     Dim b As Binding = NTSCreaBinding(Me, "SelectedValue", NTSDbField, bs)
     If b IsNot Nothing Then DataBindings.Add(b)
