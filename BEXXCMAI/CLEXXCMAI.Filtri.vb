@@ -40,7 +40,7 @@ Partial Public Class CLEXXCMAI
   ' Addresses of a text ("a@x.it; b@y.it"), lower case, added to ar once each.
   Private Shared Sub AggiungiIndirizzi(ByVal ar As List(Of String), ByVal strTesto As String)
     For Each s As String In CStr(strTesto & "").ToLower.Split(New Char() {";"c, ","c, " "c}, StringSplitOptions.RemoveEmptyEntries)
-      If s.Contains("@") AndAlso Not ar.Contains(s) Then ar.Add(s)
+      If Not ar.Contains(s) Then ar.Add(s)
     Next
   End Sub
 
@@ -67,12 +67,17 @@ Partial Public Class CLEXXCMAI
 
       If lUltimiMesi < 9999 Then sb.Append(" AND e.em_dtorsent >= now() - make_interval(months => " & P(lUltimiMesi) & ")")
 
-      ' Address filter: sender, To or Cc holds one of the addresses; for a lead also the mail linked to it.
+      ' Address filter: sender, To or Cc holds the typed text (e-mail) or is one of the addresses of the lead /
+      ' account and its contacts; for a lead also the mail linked to it.
       Dim arInd As New List(Of String)
       AggiungiIndirizzi(arInd, strFiltroEmail)
       Dim arCod() As String = CStr(strCod & "").Split("|"c)
       Select Case CStr(strTipoFiltro & "").ToLower
-        Case "email", "lead", "conto"
+        Case "email"
+          If arInd.Count > 0 Then
+            sb.Append(" AND EXISTS (SELECT 1 FROM unnest(" & P(arInd.ToArray) & "::text[]) i WHERE strpos(lower(e.em_mitt || ';' || e.em_dest || ';' || e.em_cc), i) > 0)")
+          End If
+        Case "lead", "conto"
           If arInd.Count > 0 Then
             sb.Append(" AND (regexp_split_to_array(lower(e.em_mitt || ';' || e.em_dest || ';' || e.em_cc), '[;,<>\s]+') && " & P(arInd.ToArray) & "::text[]")
             If strTipoFiltro.ToLower = "lead" AndAlso arCod.Length = 2 Then
@@ -176,17 +181,19 @@ Partial Public Class CLEXXCMAI
     Try
       strFiltro = ""
       If Not (bOggetto OrElse bMessaggio OrElse bNomeAllegato) Then Return True
+      ' Among the rows of the held list; with none held, among all the mail (the row filter keeps the list's rows).
       Dim arId As New List(Of Integer)
       Dim strTabella As String = IIf(bCmai, "EMAILS", "EMAILSI").ToString
-      If dsEmail IsNot Nothing AndAlso dsEmail.Tables.Contains(strTabella) Then
+      Dim bTutte As Boolean = dsEmail Is Nothing OrElse Not dsEmail.Tables.Contains(strTabella)
+      If Not bTutte Then
         For Each dr As DataRow In dsEmail.Tables(strTabella).Rows
           If dr.RowState <> DataRowState.Deleted Then arId.Add(NTSCInt(dr(IIf(bCmai, "em_id", "emi_id").ToString)))
         Next
       End If
       Dim strTrova As String = "%" & CStr(strTesto & "").Trim.Replace("\", "\\").Replace("%", "\%").Replace("_", "\_") & "%"
-      Dim dt As DataTable = oApp.DbFill("SELECT e.em_id FROM emails e WHERE e.em_id = ANY(@p0) AND ((@p1 AND e.em_oggetto ILIKE @p4) " &
+      Dim dt As DataTable = oApp.DbFill("SELECT e.em_id FROM emails e WHERE (@p5 OR e.em_id = ANY(@p0)) AND ((@p1 AND e.em_oggetto ILIKE @p4) " &
                                         "OR (@p2 AND e.em_testo ILIKE @p4) OR (@p3 AND EXISTS (SELECT 1 FROM emailall a WHERE a.em_id = e.em_id " &
-                                        "AND a.eal_nome ILIKE @p4))) ORDER BY e.em_id", arId.ToArray, bOggetto, bMessaggio, bNomeAllegato, strTrova)
+                                        "AND a.eal_nome ILIKE @p4))) ORDER BY e.em_id", arId.ToArray, bOggetto, bMessaggio, bNomeAllegato, strTrova, bTutte)
       If dt.Rows.Count = 0 Then
         strFiltro = "em_id = -1"
       Else
