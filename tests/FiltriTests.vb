@@ -10,8 +10,8 @@ Public Class FiltriTests
     NuovoAccount(oApp, "mario@x.it")
   End Sub
 
-  ' The control in a child window as Sub Main makes it (call parameters as a caller passes them); the window is then shown.
-  Private Function Avvia(Optional ByVal oPar As CLE__CLDP = Nothing, Optional ByVal bMostraPrima As Boolean = False) As NTSXXCMAI
+  ' A caller opening the mail window with call parameters: the window as Sub Main makes it, shown, then NTSSetParam.
+  Private Function ApriConParametri(ByVal oPar As CLE__CLDP) As NTSXXCMAI
     Dim oMenu As New CLE__MENU(oApp)
     Dim frm As New FRM__CHIL
     frm.Init(oMenu, Nothing, oApp.Ditta)
@@ -19,9 +19,8 @@ Public Class FiltriTests
     Dim ctl As New NTSXXCMAI
     ctl.Dock = DockStyle.Fill
     frm.Controls.Add(ctl)
-    If bMostraPrima Then frm.Show()
-    ctl.NTSSetParam(oMenu, "", "BNXXCMAI", oPar)
     frm.Show()
+    ctl.NTSSetParam(oMenu, "", "BNXXCMAI", oPar)
     Application.DoEvents()
     Return ctl
   End Function
@@ -60,7 +59,7 @@ Public Class FiltriTests
     Mail("Posta in arrivo", "altro@b.it", "da altro")
     Dim c As Integer = Mail("Cestino", "mario@x.it", "a cli", "em_dest = 'Cli <cli@a.it>; z@z.it'")
     Dim s As Integer = Mail("Progetti", "cli@a.it", "condivisa", "", "luigi@x.it")
-    Dim ctl As NTSXXCMAI = Avvia()
+    Dim ctl As NTSXXCMAI = ApriPosta(oApp)
     Dim nodoMail As TreeNode = ctl.tvCartelle.Nodes(0).Nodes("mario@x.it")
     Seleziona(ctl, nodoMail.Nodes("Posta in arrivo"))
 
@@ -86,7 +85,7 @@ Public Class FiltriTests
     Dim c1 As Integer = Mail("Posta in arrivo", "conto@c.it", "conto")
     Dim c2 As Integer = Mail("Posta in arrivo", "ref@c.it", "contatto del conto")
     Dim o1 As Integer = Mail("Posta in arrivo", "mario@x.it", "scritta da luigi", "em_opmitt = 'luigi'")
-    Dim ctl As NTSXXCMAI = Avvia()
+    Dim ctl As NTSXXCMAI = ApriPosta(oApp)
     Seleziona(ctl, ctl.tvCartelle.Nodes(0).Nodes("mario@x.it").Nodes("Posta in arrivo"))
 
     Applica(ctl, "Lead", ctl.edFiltroLead, "10")
@@ -115,7 +114,7 @@ Public Class FiltriTests
     Dim d As Integer = Mail("Posta in arrivo", "cli@a.it", "offerta 7", "em_tipork = '!', em_anno = 2024, em_numord = 7")
     Mail("Posta in arrivo", "cli@a.it", "offerta 8", "em_tipork = '!', em_anno = 2024, em_numord = 8")
     Mail("Posta in arrivo", "cli@a.it", "ordine 7", "em_tipork = 'R', em_anno = 2024, em_numord = 7")
-    Dim ctl As NTSXXCMAI = Avvia()
+    Dim ctl As NTSXXCMAI = ApriPosta(oApp)
     Seleziona(ctl, ctl.tvCartelle.Nodes(0).Nodes("mario@x.it"))
 
     ctl.tlbFiltro.Checked = True
@@ -129,7 +128,7 @@ Public Class FiltriTests
 
   <Fact>
   Public Sub FiltroDocumento_OgniCodiceSullaSuaColonna_ICampiVuotiNonFiltrano()
-    Dim oCle As CLEXXCMAI = Avvia().oCleCmai
+    Dim oCle As CLEXXCMAI = ApriPosta(oApp).oCleCmai
     Dim a As Integer = Mail("Posta in arrivo", "x@x.it", "fattura", "em_tipork = 'A', em_serie = 'B', em_anno = 2024, em_numord = 3")
     Dim s As Integer = Mail("Posta in arrivo", "x@x.it", "scadenza", "em_tipork = '@', em_anno = 2024, em_numord = 3, em_numrata = 2, em_conto = 1101")
     Dim v As Integer = Mail("Posta in arrivo", "x@x.it", "offerta v2", "em_tipork = '!', em_anno = 2024, em_numord = 3, em_vers = 2")
@@ -177,7 +176,7 @@ Public Class FiltriTests
     Dim s As Integer = Mail("Progetti", "cli@a.it", "condivisa", "", "luigi@x.it")
     Mail("Privata", "cli@a.it", "non condivisa", "", "luigi@x.it")
     Mail("Posta in arrivo", "cli@a.it", "di un anno fa", "em_dtorsent = now() - interval '13 months'")
-    Dim ctl As NTSXXCMAI = Avvia()
+    Dim ctl As NTSXXCMAI = ApriPosta(oApp)
     Seleziona(ctl, ctl.tvCartelle.Nodes(0).Nodes("mario@x.it").Nodes("Posta in arrivo"))
 
     ctl.tlbFiltro.Checked = True
@@ -198,7 +197,7 @@ Public Class FiltriTests
     Dim n As Integer = Mail("Posta in arrivo", "a@a.it", "documenti")
     oApp.DbExec("INSERT INTO emailall (em_id, eal_nome) VALUES (@p0, 'fattura_3.pdf')", n)
     Mail("Posta in arrivo", "a@a.it", "nulla")
-    Dim ctl As NTSXXCMAI = Avvia()
+    Dim ctl As NTSXXCMAI = ApriPosta(oApp)
     Seleziona(ctl, ctl.tvCartelle.Nodes(0).Nodes("mario@x.it").Nodes("Posta in arrivo"))
     ctl.tlbFiltro.Checked = True
     ctl.cmdApplicaDoc_Click(ctl, Nothing)
@@ -227,12 +226,12 @@ Public Class FiltriTests
     Mail("Posta in arrivo", "altro@b.it", "da altro")
     Dim d As Integer = Mail("Cestino", "altro@b.it", "offerta 7", "em_tipork = '!', em_anno = 2024, em_numord = 7")
 
-    Dim ctl As NTSXXCMAI = Avvia(New CLE__CLDP With {.strPar1 = "cli@a.it", .strPar3 = "E-mail"}, True)
+    Dim ctl As NTSXXCMAI = ApriConParametri(New CLE__CLDP With {.strPar1 = "cli@a.it", .strPar3 = "E-mail"})
     Assert.True(ctl.pnFiltro.Visible)
     Assert.Equal("cli@a.it", ctl.lbEmailFiltro.Text)
     Assert.Equal({a}, Righe(ctl))
 
-    ctl = Avvia(New CLE__CLDP With {.strPar2 = "!", .dPar1 = 2024, .dPar2 = 7}, True)
+    ctl = ApriConParametri(New CLE__CLDP With {.strPar2 = "!", .dPar1 = 2024, .dPar2 = 7})
     Assert.True(ctl.ckNoCartelle.Checked)
     Assert.Equal({d}, Righe(ctl))
   End Sub
