@@ -33,7 +33,7 @@ Partial Public Class CLEXXCMAI
               "WHERE a.em_opnome = @p0 AND a.em_email = e.em_mailserver AND a.codditt = e.codditt) THEN 'N' ELSE " &
               "(SELECT g.eda_readonly FROM emaildac g WHERE g.eda_operat = @p0 AND g.eda_mailserver = e.em_mailserver " &
               "AND (g.eda_cartella = e.em_cartella OR (@p1 AND left(e.em_cartella, length(g.eda_cartella) + 1) = g.eda_cartella || '\')) " &
-              "ORDER BY length(g.eda_cartella) DESC LIMIT 1) END::varchar AS ro) r WHERE r.ro IS NOT NULL" & strWhere & " ORDER BY e.em_dtorsent DESC, e.em_id DESC")
+              "ORDER BY length(g.eda_cartella) DESC LIMIT 1) END::varchar AS ro) r WHERE r.ro IS NOT NULL" & strWhere & " ORDER BY e.em_dtorsent DESC NULLS LAST, e.em_id DESC")
     Return sb.ToString
   End Function
 
@@ -65,7 +65,7 @@ Partial Public Class CLEXXCMAI
         sb.Append(" AND (e.em_mailserver, e.em_cartella) IN (SELECT * FROM unnest(" & P(arMail.ToArray) & "::text[], " & P(arCart.ToArray) & "::text[]))")
       End If
 
-      If lUltimiMesi < 9999 Then sb.Append(" AND e.em_dtorsent >= now() - make_interval(months => " & P(lUltimiMesi) & ")")
+      If lUltimiMesi < 9999 Then sb.Append(" AND COALESCE(e.em_dtorsent, e.em_dtins) >= current_date - make_interval(months => " & P(lUltimiMesi) & ")")
 
       ' Address filter: sender, To or Cc holds the typed text (e-mail) or is one of the addresses of the lead /
       ' account and its contacts; for a lead also the mail linked to it.

@@ -59,6 +59,7 @@ Public Class FiltriTests
     Mail("Posta in arrivo", "altro@b.it", "da altro")
     Dim c As Integer = Mail("Cestino", "mario@x.it", "a cli", "em_dest = 'Cli <cli@a.it>; z@z.it'")
     Dim s As Integer = Mail("Progetti", "cli@a.it", "condivisa", "", "luigi@x.it")
+    Dim i As Integer = Mail("Posta inviata", "mario@x.it", "inviata a cli", "em_dest = 'cli@a.it'")
     Dim ctl As NTSXXCMAI = ApriPosta(oApp)
     Dim nodoMail As TreeNode = ctl.tvCartelle.Nodes(0).Nodes("mario@x.it")
     Seleziona(ctl, nodoMail.Nodes("Posta in arrivo"))
@@ -68,7 +69,9 @@ Public Class FiltriTests
     Assert.Equal("CLI@a.it", ctl.lbEmailFiltro.Text)
 
     Seleziona(ctl, nodoMail)
-    Assert.Equal({a, c}, Righe(ctl))
+    Assert.Equal({a, c, i}, Righe(ctl))
+    Seleziona(ctl, nodoMail.Nodes("Posta inviata"))
+    Assert.Equal(i, CInt(ctl.dcInvio.List.Cast(Of DataRowView).Single()("emi_id")))
     Seleziona(ctl, ctl.tvCartelle.Nodes("luigi@x.it"))
     Assert.Equal({s}, Righe(ctl))
   End Sub
