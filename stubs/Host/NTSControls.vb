@@ -174,12 +174,6 @@ Public Class NTSComboBox
     e.DrawFocusRectangle()
   End Sub
 
-  ' Between DataSource and ValueMember SelectedValue would be the list item, not a value: no event then.
-  Protected Overrides Sub OnSelectedValueChanged(ByVal e As EventArgs)
-    If DataSource IsNot Nothing AndAlso String.IsNullOrEmpty(ValueMember) Then Exit Sub
-    MyBase.OnSelectedValueChanged(e)
-  End Sub
-
   Public Sub NTSSetParam(ByVal strDescr As String)
   End Sub
 
