@@ -173,7 +173,7 @@ Public Class FRM__CHIL
     If grd Is Nothing Then Return
     Dim grv As Object = CType(grd, Object).MainView
     Dim col As Object = grv.FocusedColumn
-    If col Is Nothing OrElse col.GetType().GetProperty("NTSZoom") Is Nothing Then Return
+    If Not TypeOf col Is NTSGridColumn Then Return
     Dim dtt As DataTable
     Select Case CStr(col.NTSZoom)
       Case "ZOOMOPERAT" : dtt = oApp.DbFill("SELECT opnome, opdescont FROM operat ORDER BY opnome")

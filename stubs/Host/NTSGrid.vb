@@ -236,7 +236,10 @@ Public Class NTSGridColumn
     Imposta("CMB", strDescrizione)
   End Sub
 
+  Public Property NTSZoom As String = ""
+
   Public Sub NTSSetParamZoom(ByVal strZoom As String)
+    NTSZoom = strZoom
   End Sub
 
   Public Sub NTSSetRichiesto()
