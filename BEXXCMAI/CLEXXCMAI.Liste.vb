@@ -39,6 +39,9 @@ Partial Public Class CLEXXCMAI
     Dim strTabella As String = IIf(bCmai, "EMAILS", "EMAILSI").ToString
     RiempiTabella(ds, strTabella, strSQL, arArgs)
     ds.Tables(strTabella).DefaultView.Sort = NomeColonna("em_dtorsent", bCmai) & " DESC, " & NomeColonna("em_id", bCmai) & " DESC"
+    ' Emptied for another load (a search, another folder): no longer this list.
+    RemoveHandler ds.Tables(strTabella).TableCleared, AddressOf ElencoSvuotato
+    AddHandler ds.Tables(strTabella).TableCleared, AddressOf ElencoSvuotato
     dsElenco = ds
     strElencoCasella = strCasella
     strElencoCartella = strCartella
@@ -47,6 +50,10 @@ Partial Public Class CLEXXCMAI
     arElencoArgs = arArgs
     Return True
   End Function
+
+  Private Sub ElencoSvuotato(ByVal sender As Object, ByVal e As DataTableClearEventArgs)
+    dsElenco = Nothing
+  End Sub
 
   ' Mail of the folder strLiv1\strLiv2\strLiv3 of the operator's mailbox strEmail.
   Public Overridable Function CaricaEmail(ByVal strEmail As String, ByVal strOperat As String, ByRef ds As DataSet, ByVal bCmai As Boolean,

@@ -7,13 +7,18 @@ Public Module Program
   <STAThread>
   Sub Main()
     Application.EnableVisualStyles()
-    Application.Run(ApriPosta(New CLE__APP))
+
+    Dim oApp As New CLE__APP
+    Dim oMenu As New CLE__MENU(oApp)
+    Application.Run(ApriPosta(oMenu))
   End Sub
 
-  ' The child window of the application oApp with the mail control, started when the window shows.
-  Public Function ApriPosta(ByVal oApp As CLE__APP) As FRM__CHIL
-    Dim oMenu As New CLE__MENU(oApp)
-
+  ''' <summary>
+  ''' The host's child window with the mail control docked in it, set up for the operator and
+  ''' company of oMenu when the window first shows.
+  ''' </summary>
+  Public Function ApriPosta(ByRef oMenu As CLE__MENU) As FRM__CHIL
+    Dim oApp As CLE__APP = oMenu.oApp
     Dim frm As New FRM__CHIL
     frm.Init(oMenu, Nothing, oApp.Ditta)
     frm.Text = "Posta elettronica - " & oApp.User.Nome & " - " & oApp.Ditta
@@ -24,9 +29,10 @@ Public Module Program
     Dim ctlCmai As New NTSXXCMAI
     ctlCmai.Dock = DockStyle.Fill
     frm.Controls.Add(ctlCmai)
-    ' When the window first shows (NTSSetParam finds it with FindForm, and the preview only loads
-    ' in a visible window).
-    AddHandler frm.ActivatedFirst, Sub() ctlCmai.NTSSetParam(oMenu, "", "BNXXCMAI", Nothing)
+    ' When the window first shows: NTSSetParam finds it with FindForm, and the preview loads only
+    ' in a visible window.
+    Dim oMenuPosta As CLE__MENU = oMenu
+    AddHandler frm.ActivatedFirst, Sub() ctlCmai.NTSSetParam(oMenuPosta, "", "BNXXCMAI", Nothing)
     Return frm
   End Function
 

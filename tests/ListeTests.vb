@@ -1,5 +1,5 @@
 ' [lists]: mail lists, preview, read flags, reply/forward, selection, period, refresh and print,
-' through the control as Program.ApriPosta starts it, and the entity's rules they rest on.
+' through the control as Program.ApriPosta starts it (Ambiente.ApriPosta), and the entity's rules they rest on.
 Imports System.Reflection
 Imports DevExpress.XtraBars
 
@@ -27,10 +27,7 @@ Public Class ListeTests
   ' The mail control started in its window as the program starts it, with the folder strCartella picked.
   Private Function Avvia(Optional ByVal strCartella As String = "Posta in arrivo") As NTSXXCMAI
     If CLE__APP.Risposte Is Nothing Then CLE__APP.Risposte = New Queue(Of Object)
-    Dim frm As FRM__CHIL = Program.ApriPosta(oApp)
-    frm.Show()
-    Application.DoEvents()
-    Dim ctl As NTSXXCMAI = frm.Controls.OfType(Of NTSXXCMAI).First
+    Dim ctl As NTSXXCMAI = ApriPosta(oApp)
     Cartella(ctl, strCartella)
     Return ctl
   End Function
@@ -52,12 +49,6 @@ Public Class ListeTests
 
   Private Shared Function Finestra(Of T As Form)() As T
     Return Application.OpenForms.OfType(Of T).LastOrDefault
-  End Function
-
-  Private Function Entita() As CLEXXCMAI
-    Dim cle As New CLEXXCMAI
-    cle.Init(oApp, Nothing, Nothing, "Visualizzazione e-mail", False, "", "")
-    Return cle
   End Function
 
   <Fact>
@@ -292,7 +283,7 @@ Public Class ListeTests
     Dim lNuova As Integer = Mail("Posta inviata", "Nuova", "S")
     Mail("Posta inviata", "Di un altro", "S", 1, "altro@localhost")
     oApp.DbExec("INSERT INTO emailall (em_id, eal_nome) VALUES (@p0, 'a.pdf')", lNuova)
-    Dim cle As CLEXXCMAI = Entita()
+    Dim cle As CLEXXCMAI = NuovaEntity(oApp)
     Dim ds As New DataSet
     Assert.True(cle.CaricaEmail(POP, oApp.User.Nome, ds, False, "Posta inviata", "", ""))
     Dim dt As DataTable = ds.Tables("EMAILSI")
@@ -308,7 +299,7 @@ Public Class ListeTests
   <Fact>
   Public Sub CaricaEmailDaPercorso_SoloConCondivisione()
     Mail("Progetti\Alfa", "Alfa", "N", 1, "luigi@localhost")
-    Dim cle As CLEXXCMAI = Entita()
+    Dim cle As CLEXXCMAI = NuovaEntity(oApp)
     Dim ds As New DataSet
     Assert.False(cle.CaricaEmailDaPercorso(oApp.Ditta, "Progetti\Alfa", "luigi@localhost", ds, True))
     oApp.DbExec("INSERT INTO emaildac VALUES (@p0, 'luigi@localhost', 'Progetti', @p1, 'S')", oApp.Ditta, oApp.User.Nome)
@@ -325,7 +316,7 @@ Public Class ListeTests
     NuovoAccount(oApp, POP)
     Dim lResta As Integer = Mail("Posta in arrivo", "Resta", "N", 2)
     Dim lVa As Integer = Mail("Posta in arrivo", "Va via", "N", 3)
-    Dim cle As CLEXXCMAI = Entita()
+    Dim cle As CLEXXCMAI = NuovaEntity(oApp)
     Dim ds As New DataSet
     cle.CaricaEmail(POP, oApp.User.Nome, ds, True, "Posta in arrivo", "", "")
     Dim dt As DataTable = ds.Tables("EMAILS")
@@ -345,6 +336,13 @@ Public Class ListeTests
     Dim drResta As DataRow = dt.Select("em_id = " & lResta)(0)
     Assert.Equal({"S", "S"}, {drResta("em_letta"), drResta("xx_sel")})
     Assert.False(cle.bInAgg)
+
+    ' A search loaded in its place is left alone.
+    cle.strTipoFiltro = "operatore"
+    cle.strCod = "nessuno"
+    Assert.True(cle.CaricaEmailDaCerca(New DataTable, ds, True))
+    Assert.True(cle.AggiornaNuoveEmail("", POP, "Posta in arrivo", True))
+    Assert.Empty(dt.Rows)
   End Sub
 
   ' Rules: unread per folder (own and shared mailboxes only), arrivals in the inbox after a time.
@@ -360,7 +358,7 @@ Public Class ListeTests
     Mail("Progetti", "e", "N", 1, "luigi@localhost")
     Mail("Privata", "f", "N", 1, "luigi@localhost")
     oApp.DbExec("INSERT INTO emaildac VALUES (@p0, 'luigi@localhost', 'Progetti', @p1, 'N')", oApp.Ditta, oApp.User.Nome)
-    Dim cle As CLEXXCMAI = Entita()
+    Dim cle As CLEXXCMAI = NuovaEntity(oApp)
     Dim n As Integer
     Assert.True(cle.ContaEmailDaLeggere(oApp.Ditta, "Posta in arrivo", POP, n))
     Assert.Equal(2, n)
