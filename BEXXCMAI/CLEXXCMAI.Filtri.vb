@@ -10,33 +10,6 @@ Partial Public Class CLEXXCMAI
   Public strSerie As String = ""
   Public lAnno, lNum, lVers, lRata, lAtt, lChia, lContr, lOppo, lCampagna, lConto As Integer
 
-  ' The DataSet of the last list load: RicercaVeloce searches among its rows.
-  Public dsEmail As DataSet
-
-  ' Columns of both lists (own.md 1.3), received-list names; the sent list gets emi_/xxi_/edai_.
-  Private Shared ReadOnly arColonneEmail() As String = {"em_id", "codditt", "em_mailserver", "em_cartella", "em_idmsgserver", "em_letta", "em_prior",
-    "em_mitt", "em_nomemitt", "em_oggetto", "em_dtorsent", "em_inoltrrepl", "em_tipork", "em_serie", "em_anno", "em_numord", "em_vers", "em_codcrac",
-    "em_codoppo", "em_ogprogr", "em_opmitt", "em_leadmitt"}
-
-  ' SELECT of the list (table EMAILS when bCmai, else EMAILSI) over the mail the operator @p0 can read:
-  ' his own mailboxes, and the folders shared with him (subfolders too when @p1); eda_readonly "N" for
-  ' his own mail, else that of the nearest share. strWhere adds conditions on e (emails).
-  Private Function QueryListaEmail(ByVal bCmai As Boolean, ByVal strWhere As String) As String
-    Dim p As String = IIf(bCmai, "", "i").ToString
-    Dim sb As New System.Text.StringBuilder("SELECT ")
-    For Each strCol As String In arColonneEmail
-      sb.Append("e." & strCol & IIf(strCol.StartsWith("em_"), " AS em" & p & strCol.Substring(2), "").ToString & ", ")
-    Next
-    sb.Append("'N'::varchar AS xx" & p & "_sel, e.em_dest AS xx" & p & "_dest, e.em_nomedest AS xx" & p & "_nomedest, " &
-              "CASE WHEN EXISTS (SELECT 1 FROM emailall x WHERE x.em_id = e.em_id) THEN 'S' ELSE 'N' END AS xx" & p & "_all, " &
-              "r.ro AS eda" & p & "_readonly FROM emails e CROSS JOIN LATERAL (SELECT CASE WHEN EXISTS (SELECT 1 FROM emailacc a " &
-              "WHERE a.em_opnome = @p0 AND a.em_email = e.em_mailserver AND a.codditt = e.codditt) THEN 'N' ELSE " &
-              "(SELECT g.eda_readonly FROM emaildac g WHERE g.eda_operat = @p0 AND g.eda_mailserver = e.em_mailserver " &
-              "AND (g.eda_cartella = e.em_cartella OR (@p1 AND left(e.em_cartella, length(g.eda_cartella) + 1) = g.eda_cartella || '\')) " &
-              "ORDER BY length(g.eda_cartella) DESC LIMIT 1) END::varchar AS ro) r WHERE r.ro IS NOT NULL" & strWhere & " ORDER BY e.em_dtorsent DESC NULLS LAST, e.em_id DESC")
-    Return sb.ToString
-  End Function
-
   ' Addresses of a text ("a@x.it; b@y.it"), lower case, added to ar once each.
   Private Shared Sub AggiungiIndirizzi(ByVal ar As List(Of String), ByVal strTesto As String)
     For Each s As String In CStr(strTesto & "").ToLower.Split(New Char() {";"c, ","c, " "c}, StringSplitOptions.RemoveEmptyEntries)
@@ -64,8 +37,6 @@ Partial Public Class CLEXXCMAI
         Next
         sb.Append(" AND (e.em_mailserver, e.em_cartella) IN (SELECT * FROM unnest(" & P(arMail.ToArray) & "::text[], " & P(arCart.ToArray) & "::text[]))")
       End If
-
-      If lUltimiMesi < 9999 Then sb.Append(" AND COALESCE(e.em_dtorsent, e.em_dtins) >= current_date - make_interval(months => " & P(lUltimiMesi) & ")")
 
       ' Address filter: sender, To or Cc holds the typed text (e-mail) or is one of the addresses of the lead /
       ' account and its contacts; for a lead also the mail linked to it.
@@ -116,9 +87,9 @@ Partial Public Class CLEXXCMAI
           End If
       End Select
 
-      RiempiTabella(ds, IIf(bCmai, "EMAILS", "EMAILSI").ToString, QueryListaEmail(bCmai, sb.ToString), args.ToArray)
-      dsEmail = ds
-      Return True
+      ' The mail the operator can read: his own mailboxes ("N"), the folders shared with him (the nearest share's mark).
+      Return CaricaElenco(ds, bCmai, "", "", "CASE WHEN EXISTS (SELECT 1 FROM emailacc a WHERE a.em_opnome = @p0 AND a.em_email = e.em_mailserver " &
+                          "AND a.codditt = e.codditt) THEN 'N' ELSE " & strSQLCondivisione & " END", sb.ToString, args.ToArray)
     Catch ex As Exception
       Return Errore(ex)
     End Try
@@ -181,12 +152,13 @@ Partial Public Class CLEXXCMAI
     Try
       strFiltro = ""
       If Not (bOggetto OrElse bMessaggio OrElse bNomeAllegato) Then Return True
-      ' Among the rows of the held list; with none held, among all the mail (the row filter keeps the list's rows).
+      ' Among the rows of the list loaded last (a folder or a search); with none held, among all the mail (the
+      ' row filter keeps the list's rows).
       Dim arId As New List(Of Integer)
       Dim strTabella As String = IIf(bCmai, "EMAILS", "EMAILSI").ToString
-      Dim bTutte As Boolean = dsEmail Is Nothing OrElse Not dsEmail.Tables.Contains(strTabella)
+      Dim bTutte As Boolean = dsElenco Is Nothing OrElse Not dsElenco.Tables.Contains(strTabella)
       If Not bTutte Then
-        For Each dr As DataRow In dsEmail.Tables(strTabella).Rows
+        For Each dr As DataRow In dsElenco.Tables(strTabella).Rows
           If dr.RowState <> DataRowState.Deleted Then arId.Add(NTSCInt(dr(IIf(bCmai, "em_id", "emi_id").ToString)))
         Next
       End If

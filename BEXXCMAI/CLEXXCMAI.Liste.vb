@@ -10,7 +10,8 @@ Partial Public Class CLEXXCMAI
     "em_mitt", "em_nomemitt", "em_oggetto", "em_dtorsent", "em_inoltrrepl", "em_tipork", "em_serie", "em_anno", "em_numord", "em_vers",
     "em_codcrac", "em_codoppo", "em_ogprogr", "em_opmitt", "em_leadmitt"}
 
-  ' The last list loaded (mailbox, folder, list, query): what AggiornaNuoveEmail loads again.
+  ' The last list loaded, by a folder or by a search (mailbox, folder, list, query): RicercaVeloce searches
+  ' among its rows, AggiornaNuoveEmail loads it again (a search has no mailbox: never).
   Private dsElenco As DataSet
   Private strElencoCasella As String = ""
   Private strElencoCartella As String = ""
@@ -18,28 +19,34 @@ Partial Public Class CLEXXCMAI
   Private strElencoSQL As String = ""
   Private arElencoArgs() As Object
 
+  ' SQL: eda_readonly of the share nearest to the folder of e (emails) for the operator @p0 (through a parent
+  ' folder when @p1); NULL when there is none.
+  Private Const strSQLCondivisione As String = "(SELECT g.eda_readonly FROM emaildac g WHERE g.eda_operat = @p0 AND g.eda_mailserver = e.em_mailserver " &
+    "AND (g.eda_cartella = e.em_cartella OR (@p1 AND left(e.em_cartella, length(g.eda_cartella) + 1) = g.eda_cartella || '\')) ORDER BY length(g.eda_cartella) DESC LIMIT 1)"
+
   ' Name of an EMAILS column in the list of bCmai.
   Private Shared Function NomeColonna(ByVal strColonna As String, ByVal bCmai As Boolean) As String
     If bCmai Then Return strColonna
     Return Regex.Replace(strColonna, "^(em|xx|eda)_", "$1i_")
   End Function
 
-  ' Loads into ds the list of bCmai with the mail of emails e matching strWhere (parameters args,
-  ' then @pN read-only mark, @pN+1 months), and keeps it as the list of mailbox/folder to refresh.
+  ' Loads into ds the list of bCmai with the mail of emails e matching strWhere (" AND ...", parameters args,
+  ' then @pN months) whose read-only mark, the SQL expression strSolaLettura, is not NULL; keeps it as the
+  ' list of mailbox/folder to refresh.
   Protected Function CaricaElenco(ByRef ds As DataSet, ByVal bCmai As Boolean, ByVal strCasella As String, ByVal strCartella As String,
                                   ByVal strSolaLettura As String, ByVal strWhere As String, ByVal ParamArray args() As Object) As Boolean
     Dim n As Integer = args.Length
     Dim strSQL As String = "SELECT " & String.Join(", ", arColonneElenco.Select(Function(c) "e." & c & " AS " & NomeColonna(c, bCmai))) &
       ", 'N' AS " & NomeColonna("xx_sel", bCmai) & ", e.em_dest AS " & NomeColonna("xx_dest", bCmai) & ", e.em_nomedest AS " & NomeColonna("xx_nomedest", bCmai) &
       ", CASE WHEN EXISTS (SELECT 1 FROM emailall a WHERE a.em_id = e.em_id) THEN 'S' ELSE 'N' END AS " & NomeColonna("xx_all", bCmai) &
-      ", @p" & n & "::text AS " & NomeColonna("eda_readonly", bCmai) & " FROM emails e WHERE " & strWhere &
-      " AND (@p" & (n + 1) & " >= 9999 OR COALESCE(e.em_dtorsent, e.em_dtins) >= current_date - make_interval(months => @p" & (n + 1) & ")) " &
+      ", r.ro AS " & NomeColonna("eda_readonly", bCmai) & " FROM emails e CROSS JOIN LATERAL (SELECT (" & strSolaLettura & ")::text AS ro) r " &
+      "WHERE r.ro IS NOT NULL" & strWhere & " AND (@p" & n & " >= 9999 OR COALESCE(e.em_dtorsent, e.em_dtins) >= current_date - make_interval(months => @p" & n & ")) " &
       "ORDER BY e.em_dtorsent DESC NULLS LAST, e.em_id DESC"
-    Dim arArgs() As Object = args.Concat({strSolaLettura, lUltimiMesi}).ToArray
+    Dim arArgs() As Object = args.Concat({lUltimiMesi}).ToArray
     Dim strTabella As String = IIf(bCmai, "EMAILS", "EMAILSI").ToString
     RiempiTabella(ds, strTabella, strSQL, arArgs)
     ds.Tables(strTabella).DefaultView.Sort = NomeColonna("em_dtorsent", bCmai) & " DESC, " & NomeColonna("em_id", bCmai) & " DESC"
-    ' Emptied for another load (a search, another folder): no longer this list.
+    ' Emptied for another load (another folder, a node with no list): no longer this list.
     RemoveHandler ds.Tables(strTabella).TableCleared, AddressOf ElencoSvuotato
     AddHandler ds.Tables(strTabella).TableCleared, AddressOf ElencoSvuotato
     dsElenco = ds
@@ -60,7 +67,7 @@ Partial Public Class CLEXXCMAI
                                           ByVal strLiv1 As String, ByVal strLiv2 As String, ByVal strLiv3 As String) As Boolean
     Try
       Dim strCartella As String = String.Join("\", {strLiv1, strLiv2, strLiv3}.Where(Function(s) NTSCStr(s) <> ""))
-      Return CaricaElenco(ds, bCmai, NTSCStr(strEmail), strCartella, "N", "e.em_mailserver = @p0 AND e.em_cartella = @p1 " &
+      Return CaricaElenco(ds, bCmai, NTSCStr(strEmail), strCartella, "'N'", " AND e.em_mailserver = @p0 AND e.em_cartella = @p1 " &
                           "AND EXISTS (SELECT 1 FROM emailacc a WHERE a.em_email = e.em_mailserver AND a.em_opnome = @p2)", NTSCStr(strEmail), strCartella, NTSCStr(strOperat))
     Catch ex As Exception
       Return Errore(ex)
@@ -71,12 +78,9 @@ Partial Public Class CLEXXCMAI
   ' (directly, or through a parent folder when bCondividiSottocartelle); read-only as the nearest share.
   Public Overridable Function CaricaEmailDaPercorso(ByVal strDitta As String, ByVal strPercorso As String, ByVal strEmail As String, ByRef ds As DataSet, ByVal bCmai As Boolean) As Boolean
     Try
-      Dim strSolaLettura As String = NTSCStr(oApp.DbScalar("SELECT eda_readonly FROM emaildac WHERE eda_operat = @p0 AND eda_mailserver = @p1 " &
-        "AND (eda_cartella = @p2 OR (@p3 AND left(@p2, length(eda_cartella) + 1) = eda_cartella || '\')) ORDER BY length(eda_cartella) DESC LIMIT 1",
-        oApp.User.Nome, NTSCStr(strEmail), NTSCStr(strPercorso), bCondividiSottocartelle))
-      If strSolaLettura = "" Then Return False
-      Return CaricaElenco(ds, bCmai, NTSCStr(strEmail), NTSCStr(strPercorso), strSolaLettura, "e.em_mailserver = @p0 AND e.em_cartella = @p1",
-                          NTSCStr(strEmail), NTSCStr(strPercorso))
+      Dim args() As Object = {oApp.User.Nome, bCondividiSottocartelle, NTSCStr(strEmail), NTSCStr(strPercorso)}
+      If NTSCStr(oApp.DbScalar("SELECT " & strSQLCondivisione & " FROM (SELECT @p2::text AS em_mailserver, @p3::text AS em_cartella) e", args)) = "" Then Return False
+      Return CaricaElenco(ds, bCmai, NTSCStr(strEmail), NTSCStr(strPercorso), strSQLCondivisione, " AND e.em_mailserver = @p2 AND e.em_cartella = @p3", args)
     Catch ex As Exception
       Return Errore(ex)
     End Try
@@ -158,8 +162,7 @@ Partial Public Class CLEXXCMAI
     Try
       If bStop Then Return False
       Riempi(dt, "SELECT e.em_mailserver, e.em_cartella, count(*)::int AS xx_dalegg FROM emails e WHERE e.em_letta = 'N' " &
-             "AND (e.em_mailserver IN (SELECT em_email FROM emailacc WHERE em_opnome = @p0) OR EXISTS (SELECT 1 FROM emaildac g WHERE g.eda_operat = @p0 " &
-             "AND g.eda_mailserver = e.em_mailserver AND (g.eda_cartella = e.em_cartella OR (@p1 AND left(e.em_cartella, length(g.eda_cartella) + 1) = g.eda_cartella || '\')))) " &
+             "AND (e.em_mailserver IN (SELECT em_email FROM emailacc WHERE em_opnome = @p0) OR " & strSQLCondivisione & " IS NOT NULL) " &
              "GROUP BY e.em_mailserver, e.em_cartella ORDER BY e.em_mailserver, e.em_cartella", oApp.User.Nome, bCondividiSottocartelle)
       dt.TableName = "DALEGGERE"
       Return True
