@@ -199,7 +199,7 @@ Partial Class FRMXXCOND
         Me.eda_operat.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.NoWrap
         Me.eda_operat.Caption = "Nome utente"
         Me.eda_operat.Enabled = True
-        Me.eda_operat.FieldName = "ed_cartella"
+        Me.eda_operat.FieldName = "eda_operat"
         Me.eda_operat.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.eda_operat.Name = "eda_operat"
         Me.eda_operat.NTSRepositoryComboBox = Nothing
@@ -219,7 +219,7 @@ Partial Class FRMXXCOND
         Me.eda_readonly.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.NoWrap
         Me.eda_readonly.Caption = "Sola lettura"
         Me.eda_readonly.Enabled = True
-        Me.eda_readonly.FieldName = "codditt"
+        Me.eda_readonly.FieldName = "eda_readonly"
         Me.eda_readonly.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText
         Me.eda_readonly.Name = "eda_readonly"
         Me.eda_readonly.NTSRepositoryComboBox = Nothing

@@ -240,9 +240,9 @@ Partial Public Class NTSXXCMAI
             ' leading or doubled separators add no depth. Example: "Clienti\Anni" gives i = 2, so
             ' the moved folder gets tag 3.
             Dim arrDest() As String = oFrmXXSCAR.strCartella.Split(separatore)
-            ' The walk starts at the current company's node under the first root node, with each
+            ' The walk starts at the mailbox's node (named by address) under the first root node, with each
             ' segment looked up by node Name.
-            tnParentNode = Me.tvCartelle.Nodes(0).Nodes(strDittaInUso)
+            tnParentNode = Me.tvCartelle.Nodes(0).Nodes(oCldp.strPar1)
 
             i = 0
 
