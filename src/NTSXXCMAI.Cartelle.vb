@@ -78,7 +78,7 @@ Partial Public Class NTSXXCMAI
 #Region "Drop of the dragged mail on a folder"
   ' The folder under the pointer that can take the dragged mail (not the shown one, not read-only).
   Private Function NodoDestinazione(ByVal e As DragEventArgs) As TreeNode
-    If strMailDragDrop = "" AndAlso Not e.Data.GetDataPresent(GetType(String)) Then Return Nothing
+    If strMailDragDrop = "" AndAlso Not e.Data.GetDataPresent(GetType(DataRow())) Then Return Nothing
     Dim nodo As TreeNode = tvCartelle.GetNodeAt(tvCartelle.PointToClient(New Point(e.X, e.Y)))
     If nodo Is Nothing OrElse nodo Is tvCartelle.SelectedNode OrElse nodo.ImageKey = "REA" Then Return Nothing
     If Not PercorsoNodo(nodo, "", "") Then Return Nothing
@@ -94,7 +94,8 @@ Partial Public Class NTSXXCMAI
   End Sub
 
   ''' <summary>
-  ''' Mail dropped on a folder: the ticked mail of the list shown (else its focused mail) moves there.
+  ''' Mail dropped on a folder: the dragged rows (else the ticked mail of the list shown, else its focused
+  ''' mail) move there.
   ''' </summary>
   Public Overridable Sub tvCartelle_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles tvCartelle.DragDrop
     Dim strEmail As String = ""
@@ -102,19 +103,15 @@ Partial Public Class NTSXXCMAI
     Try
       Dim nodo As TreeNode = NodoDestinazione(e)
       If nodo Is Nothing OrElse bOnlyRead OrElse Not PercorsoNodo(nodo, strEmail, strCartella) Then Exit Sub
-      Dim grv As NTSGridView = If(bCmai, grvCmai, grvInvio)
-      Dim dt As DataTable = dsCmai.Tables(If(bCmai, "EMAILS", "EMAILSI"))
-      If dt Is Nothing Then Exit Sub
-      Me.Validate()
-      Dim arRighe() As DataRow = dt.Select(If(bCmai, "xx_sel", "xxi_sel") & " = 'S'")
-      Dim drRiga As DataRow = Nothing
-      If arRighe.Length = 0 Then
-        drRiga = grv.NTSGetCurrentDataRow
-        If drRiga Is Nothing Then Exit Sub
-        arRighe = Nothing
+      Dim arRighe() As DataRow = TryCast(e.Data.GetData(GetType(DataRow())), DataRow())
+      If arRighe Is Nothing Then
+        Dim dt As DataTable = dsCmai.Tables(If(bCmai, "EMAILS", "EMAILSI"))
+        If dt Is Nothing Then Exit Sub
+        arRighe = dt.Select(If(bCmai, "xx_sel", "xxi_sel") & " = 'S'")
+        If arRighe.Length = 0 Then arRighe = {If(bCmai, grvCmai, grvInvio).NTSGetCurrentDataRow}
       End If
       Me.Cursor = Cursors.WaitCursor
-      oCleCmai.SpostaEmailCartella(strCartella, oParent.DittaCorrente, strEmail, arRighe, drRiga)
+      oCleCmai.SpostaEmailCartella(strCartella, oParent.DittaCorrente, strEmail, arRighe, Nothing)
       tvCartelle_AfterSelect(Me, New TreeViewEventArgs(tvCartelle.SelectedNode))
     Catch ex As Exception
       Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
