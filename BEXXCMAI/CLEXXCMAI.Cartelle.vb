@@ -282,7 +282,9 @@ Partial Public Class CLEXXCMAI
   ' once only, read-only "S" or "N". True when nothing is pending.
   Public Overridable Function RecordSalva(ByVal strDitta As String, ByVal strCartella As String) As Boolean
     Try
-      If dttCond Is Nothing OrElse dttCond.GetChanges() Is Nothing Then Return True
+      If dttCond Is Nothing Then Return True
+      FineModificheCond()
+      If dttCond.GetChanges() Is Nothing Then Return True
       Dim arRighe As DataRow() = dttCond.Select("", "", DataViewRowState.CurrentRows)
       For Each dr As DataRow In dttCond.Select("", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent)
         Dim strOperat As String = NTSCStr(dr("eda_operat")).Trim
@@ -334,6 +336,7 @@ Partial Public Class CLEXXCMAI
   Public Overridable Function TuttiSolaLettura(ByVal strValore As String) As Boolean
     Try
       If dttCond Is Nothing Then Return False
+      FineModificheCond()
       For Each dr As DataRow In dttCond.Select("", "", DataViewRowState.CurrentRows)
         dr("eda_readonly") = strValore
       Next
@@ -344,6 +347,13 @@ Partial Public Class CLEXXCMAI
   End Function
 
 #Region "Helpers"
+  ' A row still in edit in the list bound to the sharing table (its default view) goes into the table.
+  Private Sub FineModificheCond()
+    For Each drv As DataRowView In dttCond.DefaultView.Cast(Of DataRowView).Where(Function(r) r.IsNew OrElse r.IsEdit).ToList
+      drv.EndEdit()
+    Next
+  End Sub
+
   Private Shared Function Percorso(ByVal strLiv1 As String, ByVal strLiv2 As String, ByVal strLiv3 As String) As String
     Return String.Join("\", New String() {NTSCStr(strLiv1), NTSCStr(strLiv2), NTSCStr(strLiv3)}.Where(Function(s) s <> ""))
   End Function

@@ -218,7 +218,6 @@ Public Class CartelleTests
                                Assert.Contains("Progetti", frm.lbCartella.Text)
                                frm.grvCond.NTSNuovo("")
                                frm.dcCond.Current("eda_operat") = "luigi"
-                               frm.dcCond.EndEdit()
                                frm.tlbSolaLettura_ItemClick(Nothing, Nothing)
                                frm.Close()
                              End Sub)
@@ -246,6 +245,68 @@ Public Class CartelleTests
       Assert.False(oCle.RecordSalva("DITTA1", "Progetti"))
     Next
     Assert.Empty(Elenco("SELECT eda_operat FROM emaildac"))
+  End Sub
+#End Region
+
+#Region "Mail: delete and move from the lists"
+  Private Function CartellaDi(ByVal lId As Integer) As String
+    Return CStr(oApp.DbScalar("SELECT em_cartella FROM emails WHERE em_id = @p0", lId))
+  End Function
+
+  <Fact>
+  Public Sub Cancella_DallArrivoAlCestino_DalCestinoDefinitivaAncheASpunte()
+    Dim a As Integer = Mail("Posta in arrivo")
+    Mail("Cestino")
+    Dim ctl As NTSXXCMAI = Avvia()
+    Nodo(ctl, "mario@x.it", "Posta in arrivo")
+    Rispondi(DialogResult.Yes)
+    ctl.tlbCancEmail_ItemClick(Nothing, Nothing)
+    Assert.Equal("Cestino", CartellaDi(a))
+
+    Nodo(ctl, "mario@x.it", "Cestino")
+    For Each dr As DataRow In ctl.dsCmai.Tables("EMAILS").Rows
+      dr("xx_sel") = "S"
+    Next
+    Rispondi(DialogResult.Yes)
+    ctl.tlbCancEmail_ItemClick(Nothing, Nothing)
+    Assert.Contains(CLE__APP.Messaggi, Function(s) s.EndsWith("Verranno cancellate 2 email"))
+    Assert.Empty(Elenco("SELECT em_cartella FROM emails"))
+    Assert.Equal(0, ctl.dsCmai.Tables("EMAILS").Rows.Count)
+  End Sub
+
+  <Fact>
+  Public Sub Sposta_ColSelettoreETrascinandoSuUnaCartella()
+    Cartelle("Clienti")
+    Dim a As Integer = Mail("Posta in arrivo")
+    Dim ctl As NTSXXCMAI = Avvia()
+    Nodo(ctl, "mario@x.it", "Posta in arrivo")
+    ConDialogo(Of FRMXXSCAR)(Sub() ctl.tlbSpostaEmail_ItemClick(Nothing, Nothing),
+                             Sub(frm)
+                               frm.dcScar.Position = frm.dcScar.Find("ed_cartella", "Clienti")
+                               frm.cmdConferma_Click(Nothing, Nothing)
+                             End Sub)
+    Assert.Equal("Clienti", CartellaDi(a))
+
+    Nodo(ctl, "mario@x.it", "Clienti")
+    Dim nodoCestino As TreeNode = ctl.tvCartelle.Nodes(0).Nodes("mario@x.it").Nodes("Cestino")
+    Dim pt As Point = ctl.tvCartelle.PointToScreen(New Point(nodoCestino.Bounds.X + 5, nodoCestino.Bounds.Y + 5))
+    Dim dati As New DataObject(ctl.dsCmai.Tables("EMAILS").Select())
+    ctl.tvCartelle_DragDrop(ctl.tvCartelle, New DragEventArgs(dati, 0, pt.X, pt.Y, DragDropEffects.Move, DragDropEffects.Move))
+    Assert.Equal("Cestino", CartellaDi(a))
+    Assert.Equal(0, ctl.dsCmai.Tables("EMAILS").Rows.Count)
+  End Sub
+
+  <Fact>
+  Public Sub SvuotaCestino_TogliTuttaLaPostaDelCestinoAncheVecchia()
+    Mail("Cestino")
+    oApp.DbExec("UPDATE emails SET em_dtorsent = now() - interval '3 years' WHERE em_id = @p0", Mail("Cestino"))
+    Mail("Posta in arrivo")
+    Dim ctl As NTSXXCMAI = Avvia()
+    Nodo(ctl, "mario@x.it", "Cestino")
+    Rispondi(DialogResult.Yes)
+    ctl.tlbSvuotaCestino_ItemClick(Nothing, Nothing)
+    Assert.Equal({"Posta in arrivo"}, Elenco("SELECT em_cartella FROM emails"))
+    Assert.Equal(12, ctl.oCleCmai.lUltimiMesi)
   End Sub
 #End Region
 
