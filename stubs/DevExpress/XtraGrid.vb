@@ -225,6 +225,11 @@ Namespace Global.DevExpress.XtraGrid.Columns
       If View IsNot Nothing Then View.SyncColumns()
     End Sub
 
+    ' Only the read-only state of its grid column: rebuilding the columns from a focus event breaks the grid.
+    Protected Friend Sub OnEditableChanged()
+      If View IsNot Nothing Then View.SyncReadOnly(Me)
+    End Sub
+
     Protected Friend Overridable Function CreateCellColumn() As DataGridViewColumn
       Return New DataGridViewTextBoxColumn
     End Function
@@ -430,6 +435,13 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
 
     Private Sub Bs_CurrentChanged(ByVal sender As Object, ByVal e As EventArgs)
       CheckFocus()
+    End Sub
+
+    Friend Sub SyncReadOnly(ByVal gc As GridColumn)
+      If Dgv Is Nothing Then Exit Sub
+      For Each c As DataGridViewColumn In Dgv.Columns
+        If c.Tag Is gc Then c.ReadOnly = TypeOf c Is DataGridViewCheckBoxColumn OrElse Not IsCellEditable(gc, Nothing)
+      Next
     End Sub
 
     ' Builds the grid's columns again from Columns, in VisibleIndex order.

@@ -47,6 +47,8 @@ Public Class NTSGridView
     If Not NTSAllowInsert OrElse DataBinding Is Nothing Then Exit Sub
     If RowCount > 0 AndAlso Not CanLeaveRow() Then Exit Sub
     DataBinding.AddNew()
+    ' Mono's BindingSource stays on the old row after AddNew.
+    DataBinding.Position = DataBinding.Count - 1
     ShowFocusedRow(True)
   End Sub
 
@@ -189,7 +191,7 @@ Public Class NTSGridColumn
     End Get
     Set(ByVal value As Boolean)
       _enabled = value
-      OnChanged()
+      OnEditableChanged()
     End Set
   End Property
 
