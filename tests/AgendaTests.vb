@@ -169,8 +169,6 @@ Public Class AgendaTests
   <Fact>
   Public Sub ProssimeAttivita_ElencoColoratoAggiornatoDalTimer()
     Dim oApp As CLE__APP = NuovaApp()
-    ' Auto-update off: the full pass runs without the [lists] refresh.
-    oApp.DbExec("INSERT INTO settings VALUES ('mario', 'BSXXCMAI', 'RECENT', '.', 'Aggiorna', '0')")
     oApp.DbExec("INSERT INTO tabtipa VALUES ('TEL', 'Telefonata', 255)")
     Attivita(oApp, 1, Today.AddDays(2), 14.5D, "D", strTipo:="TEL")
     Attivita(oApp, 2, Today.AddDays(1), 9D, "E")
