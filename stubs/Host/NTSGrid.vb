@@ -199,7 +199,7 @@ Public Class NTSGridColumn
     End Get
     Set(ByVal value As Boolean)
       _enabled = value
-      OnChanged()
+      OnEditableChanged()
     End Set
   End Property
 
