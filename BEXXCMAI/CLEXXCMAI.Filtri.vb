@@ -17,7 +17,7 @@ Partial Public Class CLEXXCMAI
     Next
   End Sub
 
-  ' The search list: the folders of dtCartelle (codditt, em_mailserver, em_cartella from the tree), or every
+  ' The search list: the folders of dtCartelle (em_mailserver, em_cartella from the tree), or every
   ' folder the operator can read when bNoCartelle or dtCartelle is empty; the period lUltimiMesi; the
   ' address / lead / account / operator filter; the document filter.
   Public Overridable Function CaricaEmailDaCerca(ByRef dtCartelle As DataTable, ByRef ds As DataSet, ByVal bCmai As Boolean) As Boolean

@@ -66,7 +66,7 @@ Partial Public Class CLEXXCMAI
   Public Overridable Function CaricaEmail(ByVal strEmail As String, ByVal strOperat As String, ByRef ds As DataSet, ByVal bCmai As Boolean,
                                           ByVal strLiv1 As String, ByVal strLiv2 As String, ByVal strLiv3 As String) As Boolean
     Try
-      Dim strCartella As String = String.Join("\", {strLiv1, strLiv2, strLiv3}.Where(Function(s) NTSCStr(s) <> ""))
+      Dim strCartella As String = Percorso(strLiv1, strLiv2, strLiv3)
       Return CaricaElenco(ds, bCmai, NTSCStr(strEmail), strCartella, "'N'", " AND e.em_mailserver = @p0 AND e.em_cartella = @p1 " &
                           "AND EXISTS (SELECT 1 FROM emailacc a WHERE a.em_email = e.em_mailserver AND a.em_opnome = @p2)", NTSCStr(strEmail), strCartella, NTSCStr(strOperat))
     Catch ex As Exception

@@ -24,30 +24,22 @@ Partial Public Class NTSXXCMAI
 
   ''' <summary>
   ''' Unread counters of the folder nodes from nodo down: Text = Name + " (k)" and bold while the
-  ''' folder (mailbox of the nearest "Ditta" node, path = the names below it) has k unread messages
+  ''' folder (mailbox and path as PercorsoNodo gives them) has k unread messages
   ''' in dt (em_mailserver, em_cartella, xx_dalegg). bCambiato becomes True when a node changes.
   ''' </summary>
   Public Overridable Sub AggiornaCartelle(ByVal nodo As TreeNode, ByRef bCambiato As Boolean, ByVal dt As DataTable)
     Try
-      Dim strTag As String = NTSCStr(nodo.Tag)
-      If strTag <> "Operat" AndAlso strTag <> "Email" AndAlso strTag <> "Ditta" Then
-        Dim strCartella As String = nodo.Name
-        Dim nodoDitta As TreeNode = nodo.Parent
-        While Not nodoDitta Is Nothing AndAlso NTSCStr(nodoDitta.Tag) <> "Ditta"
-          strCartella = nodoDitta.Name & "\" & strCartella
-          nodoDitta = nodoDitta.Parent
-        End While
-        If Not nodoDitta Is Nothing Then
-          Dim k As Integer = 0
-          For Each dr As DataRow In dt.Rows
-            If NTSCStr(dr("em_mailserver")) = nodoDitta.Name AndAlso NTSCStr(dr("em_cartella")) = strCartella Then k = NTSCInt(dr("xx_dalegg"))
-          Next
-          Dim strTesto As String = nodo.Name & If(k > 0, " (" & k & ")", "")
-          If nodo.Text <> strTesto OrElse (Not nodo.NodeFont Is Nothing AndAlso nodo.NodeFont.Bold) <> (k > 0) Then
-            nodo.NodeFont = New Font(Me.Font, If(k > 0, FontStyle.Bold, FontStyle.Regular))
-            nodo.Text = strTesto
-            bCambiato = True
-          End If
+      Dim strCasella As String = "", strCartella As String = ""
+      If PercorsoNodo(nodo, strCasella, strCartella) Then
+        Dim k As Integer = 0
+        For Each dr As DataRow In dt.Rows
+          If NTSCStr(dr("em_mailserver")) = strCasella AndAlso NTSCStr(dr("em_cartella")) = strCartella Then k = NTSCInt(dr("xx_dalegg"))
+        Next
+        Dim strTesto As String = nodo.Name & If(k > 0, " (" & k & ")", "")
+        If nodo.Text <> strTesto OrElse (Not nodo.NodeFont Is Nothing AndAlso nodo.NodeFont.Bold) <> (k > 0) Then
+          nodo.NodeFont = New Font(Me.Font, If(k > 0, FontStyle.Bold, FontStyle.Regular))
+          nodo.Text = strTesto
+          bCambiato = True
         End If
       End If
       For Each nodoFiglio As TreeNode In nodo.Nodes
