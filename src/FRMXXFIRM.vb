@@ -263,7 +263,7 @@ Partial Public Class FRMXXFIRM
 			' In VB a Nothing string equals "", so the first selection after loading skips the
 			' save prompt.
 			If strOldDitta <> "" Then
-				dtrTemp = dttFirm.Select("codditt = '" & strOldDitta & "'")
+				dtrTemp = dttFirm.Select("em_email = " & CStrSQL(strOldDitta))
 				strOld = NTSCStr(dtrTemp(0)("em_firmamail"))
 				strNew = NTSCStr(ceEditor.wbEmail.Document.Body.InnerHtml)
 

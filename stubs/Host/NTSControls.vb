@@ -177,6 +177,17 @@ Public Class NTSComboBox
   Public Sub NTSSetParam(ByVal strDescr As String)
   End Sub
 
+  ' A list without its ValueMember yet has no value (WinForms would give the row itself); setting
+  ' the ValueMember gives it.
+  Protected Overrides Sub OnSelectedValueChanged(ByVal e As EventArgs)
+    If DataSource Is Nothing OrElse ValueMember <> "" Then MyBase.OnSelectedValueChanged(e)
+  End Sub
+
+  Protected Overrides Sub OnValueMemberChanged(ByVal e As EventArgs)
+    MyBase.OnValueMemberChanged(e)
+    If DataSource IsNot Nothing AndAlso ValueMember <> "" Then MyBase.OnSelectedValueChanged(e)
+  End Sub
+
   Public Sub NTSBindField(ByVal bs As BindingSource)
     Dim b As Binding = NTSCreaBinding(Me, "SelectedValue", NTSDbField, bs)
     If b IsNot Nothing Then DataBindings.Add(b)
@@ -237,6 +248,8 @@ Public Class NTSCheckBox
     AddHandler b.Format, Sub(s, e) e.Value = (Convert.ToString(e.Value) = NTSCheckValue)
     AddHandler b.Parse, Sub(s, e) e.Value = If(CBool(e.Value), NTSCheckValue, NTSUnCheckValue)
     DataBindings.Add(b)
+    ' Mono's bindings miss a row's values changing under them (RejectChanges): read them again.
+    AddHandler bs.ListChanged, Sub() b.ReadValue()
   End Sub
 End Class
 
