@@ -177,15 +177,16 @@ Public Class NTSComboBox
   Public Sub NTSSetParam(ByVal strDescr As String)
   End Sub
 
-  ' A list without its ValueMember yet has no value (WinForms would give the row itself); setting
-  ' the ValueMember gives it.
+  ' Between DataSource and ValueMember the value is the whole row: the change is raised once ValueMember is set
+  ' (Mono's ValueMember does not raise it).
   Protected Overrides Sub OnSelectedValueChanged(ByVal e As EventArgs)
-    If DataSource Is Nothing OrElse ValueMember <> "" Then MyBase.OnSelectedValueChanged(e)
+    If DataSource IsNot Nothing AndAlso ValueMember = "" Then Exit Sub
+    MyBase.OnSelectedValueChanged(e)
   End Sub
 
   Protected Overrides Sub OnValueMemberChanged(ByVal e As EventArgs)
     MyBase.OnValueMemberChanged(e)
-    If DataSource IsNot Nothing AndAlso ValueMember <> "" Then MyBase.OnSelectedValueChanged(e)
+    OnSelectedValueChanged(e)
   End Sub
 
   Public Sub NTSBindField(ByVal bs As BindingSource)
