@@ -151,15 +151,16 @@ Partial Public Class CLEXXCMAI
 
   ' Stores the changes of the held REGOLE table (the grid's pending edit included). A condition must
   ' be one of arCondizioniRegole with a value, the action "SPO" with a folder; a blank mailbox is the
-  ' operator's only one. Nothing is stored when a row is wrong.
+  ' operator's only one. Nothing is stored when a row is wrong; a new row with nothing in it is no rule.
   Public Overridable Function SalvaRegole() As Boolean
     Try
       Dim dt As DataTable = dsRegole.Tables("REGOLE")
-      For Each drv As DataRowView In dt.DefaultView.Cast(Of DataRowView).ToList
-        If drv.IsNew OrElse drv.IsEdit Then drv.EndEdit()
-      Next
+      ' The grid's pending rows are checked before they are ended: Mono's grid shows an ended new row twice
+      ' until the table is accepted.
+      Dim arInModifica As List(Of DataRowView) = dt.DefaultView.Cast(Of DataRowView).Where(Function(v) v.IsNew OrElse v.IsEdit).ToList
       Dim dtCaselle As DataTable = oApp.DbFill("SELECT DISTINCT em_email FROM emailacc WHERE em_opnome = @p0 AND em_email <> ''", oApp.User.Nome)
-      For Each dr As DataRow In dt.Select("", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent)
+      For Each dr As DataRow In dt.Select("", "", DataViewRowState.Added Or DataViewRowState.ModifiedCurrent).Union(arInModifica.Select(Function(v) v.Row))
+        If RegolaVuota(dr) Then Continue For
         If NTSCStr(dr("re_email")).Trim = "" AndAlso dtCaselle.Rows.Count = 1 Then dr("re_email") = dtCaselle.Rows(0)("em_email")
         Dim strErr As String = ""
         If NTSCStr(dr("re_email")).Trim = "" Then
@@ -175,18 +176,20 @@ Partial Public Class CLEXXCMAI
         End If
         If strErr <> "" Then Throw New ApplicationException(strErr)
       Next
+      arInModifica.ForEach(Sub(v) v.EndEdit())
       Using cn As Npgsql.NpgsqlConnection = oApp.OpenDb(), tr As Npgsql.NpgsqlTransaction = cn.BeginTransaction
         For Each dr As DataRow In dt.Rows
-          Select Case dr.RowState
-            Case DataRowState.Deleted
-              Esegui(cn, "DELETE FROM regole WHERE re_id = @p0", dr("re_id", DataRowVersion.Original))
-            Case DataRowState.Added
-              dr("re_id") = Esegui(cn, "INSERT INTO regole (re_email, re_cond, re_valcond, re_azione, re_valazione) VALUES (@p0, @p1, @p2, @p3, @p4) RETURNING re_id",
-                                   dr("re_email"), NTSCStr(dr("re_cond")).Trim.ToUpper, dr("re_valcond"), NTSCStr(dr("re_azione")).Trim.ToUpper, dr("re_valazione"))
-            Case DataRowState.Modified
-              Esegui(cn, "UPDATE regole SET re_email = @p0, re_cond = @p1, re_valcond = @p2, re_azione = @p3, re_valazione = @p4 WHERE re_id = @p5",
-                     dr("re_email"), NTSCStr(dr("re_cond")).Trim.ToUpper, dr("re_valcond"), NTSCStr(dr("re_azione")).Trim.ToUpper, dr("re_valazione"), dr("re_id"))
-          End Select
+          If dr.RowState = DataRowState.Deleted Then
+            Esegui(cn, "DELETE FROM regole WHERE re_id = @p0", dr("re_id", DataRowVersion.Original))
+          ElseIf dr.RowState = DataRowState.Unchanged OrElse RegolaVuota(dr) Then
+            Continue For
+          ElseIf IsDBNull(dr("re_id")) Then
+            dr("re_id") = Esegui(cn, "INSERT INTO regole (re_email, re_cond, re_valcond, re_azione, re_valazione) VALUES (@p0, @p1, @p2, @p3, @p4) RETURNING re_id",
+                                 dr("re_email"), NTSCStr(dr("re_cond")).Trim.ToUpper, dr("re_valcond"), NTSCStr(dr("re_azione")).Trim.ToUpper, dr("re_valazione"))
+          Else
+            Esegui(cn, "UPDATE regole SET re_email = @p0, re_cond = @p1, re_valcond = @p2, re_azione = @p3, re_valazione = @p4 WHERE re_id = @p5",
+                   dr("re_email"), NTSCStr(dr("re_cond")).Trim.ToUpper, dr("re_valcond"), NTSCStr(dr("re_azione")).Trim.ToUpper, dr("re_valazione"), dr("re_id"))
+          End If
         Next
         tr.Commit()
       End Using
@@ -195,6 +198,10 @@ Partial Public Class CLEXXCMAI
     Catch ex As Exception
       Return Errore(ex)
     End Try
+  End Function
+
+  Private Shared Function RegolaVuota(ByVal dr As DataRow) As Boolean
+    Return IsDBNull(dr("re_id")) AndAlso {"re_cond", "re_valcond", "re_azione", "re_valazione"}.All(Function(c) NTSCStr(dr(c)).Trim = "")
   End Function
 
   ' One statement on an open connection (its transaction); the first value it gives.

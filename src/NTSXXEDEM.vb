@@ -19,7 +19,7 @@ Public Class NTSXXEDEM
   End Sub
 
   Public Overridable Sub NTSSetParam(ByRef Menu As CLE__MENU, ByVal Titolo As String, ByVal ChildChiamante As String, ByRef Param As CLE__CLDP)
-    ' [settings] editing options from Param (bPar1).
+    ' The editor stays editable; the call parameters (bPar1 False from the signature window) are kept.
     oMenu = Menu
     oApp = oMenu.oApp
     strTitolo = Titolo

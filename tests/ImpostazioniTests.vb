@@ -170,6 +170,8 @@ Public Class ImpostazioniTests
     Dim ds As New DataSet, dtCmb As New DataTable
     Assert.True(cle.ApriRegole(ds, dtCmb))
     Assert.Equal(1, dtCmb.Rows.Count)
+    ds.Tables("REGOLE").Rows.Add()
+    Assert.True(cle.SalvaRegole())
     Dim dr As DataRow = ds.Tables("REGOLE").Rows.Add(Nothing, "", "XXX", "x@y.it", "SPO", "Cestino")
     Assert.False(cle.SalvaRegole())
     dr("re_cond") = "IND"
