@@ -177,22 +177,20 @@ Partial Public Class CLEXXCMAI
         If strErr <> "" Then Throw New ApplicationException(strErr)
       Next
       arInModifica.ForEach(Sub(v) v.EndEdit())
-      Using cn As Npgsql.NpgsqlConnection = oApp.OpenDb(), tr As Npgsql.NpgsqlTransaction = cn.BeginTransaction
-        For Each dr As DataRow In dt.Rows
-          If dr.RowState = DataRowState.Deleted Then
-            Esegui(cn, "DELETE FROM regole WHERE re_id = @p0", dr("re_id", DataRowVersion.Original))
-          ElseIf dr.RowState = DataRowState.Unchanged OrElse RegolaVuota(dr) Then
-            Continue For
-          ElseIf IsDBNull(dr("re_id")) Then
-            dr("re_id") = Esegui(cn, "INSERT INTO regole (re_email, re_cond, re_valcond, re_azione, re_valazione) VALUES (@p0, @p1, @p2, @p3, @p4) RETURNING re_id",
-                                 dr("re_email"), NTSCStr(dr("re_cond")).Trim.ToUpper, dr("re_valcond"), NTSCStr(dr("re_azione")).Trim.ToUpper, dr("re_valazione"))
-          Else
-            Esegui(cn, "UPDATE regole SET re_email = @p0, re_cond = @p1, re_valcond = @p2, re_azione = @p3, re_valazione = @p4 WHERE re_id = @p5",
-                   dr("re_email"), NTSCStr(dr("re_cond")).Trim.ToUpper, dr("re_valcond"), NTSCStr(dr("re_azione")).Trim.ToUpper, dr("re_valazione"), dr("re_id"))
-          End If
-        Next
-        tr.Commit()
-      End Using
+      ' A row keeps the re_id it is stored under, so a save cut short is finished by the next one.
+      For Each dr As DataRow In dt.Rows
+        If dr.RowState = DataRowState.Deleted Then
+          oApp.DbExec("DELETE FROM regole WHERE re_id = @p0", dr("re_id", DataRowVersion.Original))
+        ElseIf dr.RowState = DataRowState.Unchanged OrElse RegolaVuota(dr) Then
+          Continue For
+        ElseIf IsDBNull(dr("re_id")) Then
+          dr("re_id") = oApp.DbScalar("INSERT INTO regole (re_email, re_cond, re_valcond, re_azione, re_valazione) VALUES (@p0, @p1, @p2, @p3, @p4) RETURNING re_id",
+                                      dr("re_email"), NTSCStr(dr("re_cond")).Trim.ToUpper, dr("re_valcond"), NTSCStr(dr("re_azione")).Trim.ToUpper, dr("re_valazione"))
+        Else
+          oApp.DbExec("UPDATE regole SET re_email = @p0, re_cond = @p1, re_valcond = @p2, re_azione = @p3, re_valazione = @p4 WHERE re_id = @p5",
+                      dr("re_email"), NTSCStr(dr("re_cond")).Trim.ToUpper, dr("re_valcond"), NTSCStr(dr("re_azione")).Trim.ToUpper, dr("re_valazione"), dr("re_id"))
+        End If
+      Next
       dt.AcceptChanges()
       Return True
     Catch ex As Exception
@@ -202,16 +200,6 @@ Partial Public Class CLEXXCMAI
 
   Private Shared Function RegolaVuota(ByVal dr As DataRow) As Boolean
     Return IsDBNull(dr("re_id")) AndAlso {"re_cond", "re_valcond", "re_azione", "re_valazione"}.All(Function(c) NTSCStr(dr(c)).Trim = "")
-  End Function
-
-  ' One statement on an open connection (its transaction); the first value it gives.
-  Private Shared Function Esegui(ByVal cn As Npgsql.NpgsqlConnection, ByVal strSQL As String, ByVal ParamArray args() As Object) As Object
-    Using cmd As New Npgsql.NpgsqlCommand(strSQL, cn)
-      For i As Integer = 0 To args.Length - 1
-        cmd.Parameters.AddWithValue("p" & i, If(args(i) Is Nothing, DBNull.Value, args(i)))
-      Next
-      Return cmd.ExecuteScalar()
-    End Using
   End Function
 
   ' strRegola = "re_email|re_cond|re_valcond|re_azione|re_valazione" (built by the grid menu's Blocca
