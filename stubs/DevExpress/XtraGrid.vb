@@ -421,7 +421,11 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
       AddHandler d.DataError, Sub(s, e) e.ThrowException = False
       AddHandler d.CellPainting, AddressOf Dgv_CellPainting
       AddHandler d.KeyDown, AddressOf Dgv_KeyDown
-      AddHandler d.MouseDown, Sub(s, e) RaiseMouseDown(e)
+      ' Any button focuses the grid (a right click too, before its menu opens), as DevExpress does.
+      AddHandler d.MouseDown, Sub(s, e)
+                                If Not d.Focused Then d.Focus()
+                                RaiseMouseDown(e)
+                              End Sub
       AddHandler d.DoubleClick, Sub(s, e) RaiseDoubleClick(e)
       If g.DataSource IsNot Nothing Then Bind(g.DataSource) Else SyncColumns()
     End Sub
