@@ -15,7 +15,7 @@ Public Module Program
 
   ''' <summary>
   ''' The host's child window with the mail control docked in it, set up for the operator and
-  ''' company of oMenu.
+  ''' company of oMenu when the window first shows.
   ''' </summary>
   Public Function ApriPosta(ByRef oMenu As CLE__MENU) As FRM__CHIL
     Dim oApp As CLE__APP = oMenu.oApp
@@ -29,8 +29,10 @@ Public Module Program
     Dim ctlCmai As New NTSXXCMAI
     ctlCmai.Dock = DockStyle.Fill
     frm.Controls.Add(ctlCmai)
-    ' After the control is in the window: NTSSetParam finds its window with FindForm.
-    ctlCmai.NTSSetParam(oMenu, "", "BNXXCMAI", Nothing)
+    ' When the window first shows: NTSSetParam finds it with FindForm, and the preview loads only
+    ' in a visible window.
+    Dim oMenuPosta As CLE__MENU = oMenu
+    AddHandler frm.ActivatedFirst, Sub() ctlCmai.NTSSetParam(oMenuPosta, "", "BNXXCMAI", Nothing)
     Return frm
   End Function
 

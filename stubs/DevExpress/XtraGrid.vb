@@ -87,6 +87,7 @@ Namespace Global.DevExpress.XtraGrid
     Inherits DataGridView
     Friend View As GridView
     Private bUser As Boolean
+    Private nReset As Integer
 
     Public Sub New()
       AutoGenerateColumns = False
@@ -97,14 +98,21 @@ Namespace Global.DevExpress.XtraGrid
       MultiSelect = False
       BackgroundColor = SystemColors.Window
       Dock = DockStyle.Fill
+      AddHandler Rows.CollectionChanged, Sub(s, e) If e.Action = System.ComponentModel.CollectionChangeAction.Refresh Then nReset += 1
     End Sub
 
-    ' A row change asked by the user passes through the view's BeforeLeaveRow first.
+    ' A row change asked by the user passes through the view's BeforeLeaveRow first. When the
+    ' handlers reset the rows (Mono resets them at every AcceptChanges), the move is made afterwards.
     Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
       If bUser AndAlso View IsNot Nothing AndAlso CurrentCellAddress.Y >= 0 AndAlso rowIndex <> CurrentCellAddress.Y Then
         bUser = False
         If IsCurrentCellInEditMode AndAlso Not EndEdit() Then Return False
+        Dim nPrima As Integer = nReset
         If Not View.LeaveRow() Then Return False
+        If nReset <> nPrima Then
+          BeginInvoke(New MethodInvoker(Sub() If rowIndex < RowCount AndAlso columnIndex < ColumnCount Then CurrentCell = Me(columnIndex, rowIndex)))
+          Return False
+        End If
       End If
       Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
     End Function
@@ -223,6 +231,11 @@ Namespace Global.DevExpress.XtraGrid.Columns
 
     Protected Friend Sub OnChanged()
       If View IsNot Nothing Then View.SyncColumns()
+    End Sub
+
+    ' Only the read-only state of its grid column: rebuilding the columns from a focus event breaks the grid.
+    Protected Friend Sub OnEditableChanged()
+      If View IsNot Nothing Then View.SyncReadOnly(Me)
     End Sub
 
     Protected Friend Overridable Function CreateCellColumn() As DataGridViewColumn
@@ -448,6 +461,13 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
 
     Private Sub Bs_CurrentChanged(ByVal sender As Object, ByVal e As EventArgs)
       CheckFocus()
+    End Sub
+
+    Friend Sub SyncReadOnly(ByVal gc As GridColumn)
+      If Dgv Is Nothing Then Exit Sub
+      For Each c As DataGridViewColumn In Dgv.Columns
+        If c.Tag Is gc Then c.ReadOnly = TypeOf c Is DataGridViewCheckBoxColumn OrElse Not IsCellEditable(gc, Nothing)
+      Next
     End Sub
 
     ' Builds the grid's columns again from Columns, in VisibleIndex order.

@@ -199,7 +199,7 @@ Public Class NTSGridColumn
     End Get
     Set(ByVal value As Boolean)
       _enabled = value
-      OnChanged()
+      OnEditableChanged()
     End Set
   End Property
 
@@ -236,7 +236,10 @@ Public Class NTSGridColumn
     Imposta("CMB", strDescrizione)
   End Sub
 
+  Public Property NTSZoom As String = ""
+
   Public Sub NTSSetParamZoom(ByVal strZoom As String)
+    NTSZoom = strZoom
   End Sub
 
   Public Sub NTSSetRichiesto()
