@@ -6,7 +6,7 @@ Imports System.IO
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Module Ambiente
-  Public ReadOnly strServer As String = CLE__APP.NzEnv("SYTAVAN_TEST_SERVER", "Host=127.0.0.1;Port=55432;Username=postgres")
+  Public ReadOnly strServer As String = CLE__APP.NzEnv("SYTAVAN_TEST_SERVER", "Host=127.0.0.1;Port=55432;Username=postgres;Pooling=false")
 
   ' Creates an empty database with BEXXCMAI/schema.sql and returns an application object on it.
   Public Function NuovaApp(Optional ByVal strOperat As String = "mario", Optional ByVal strDitta As String = "DITTA1") As CLE__APP

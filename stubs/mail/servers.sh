@@ -14,7 +14,7 @@ if [ ! -d "$W/pg" ]; then
   su postgres -c "$B/initdb -D $W/pg -U postgres -A trust --no-sync -E UTF8 --locale=C.UTF-8" >/dev/null
 fi
 su postgres -c "$B/pg_ctl -D $W/pg status" >/dev/null 2>&1 || \
-  su postgres -c "$B/pg_ctl -D $W/pg -l $W/pgrun/log -w -o '-h 127.0.0.1 -p 55432 -k $W/pgrun -c fsync=off' start" >/dev/null
+  su postgres -c "$B/pg_ctl -D $W/pg -l $W/pgrun/log -w -o '-h 127.0.0.1 -p 55432 -k $W/pgrun -c fsync=off -c max_connections=300' start" >/dev/null
 if ! psql -h 127.0.0.1 -p 55432 -U postgres -Atc "select 1 from pg_database where datname='sytavan'" | grep -q 1; then
   psql -h 127.0.0.1 -p 55432 -U postgres -qc "create database sytavan"
   psql -h 127.0.0.1 -p 55432 -U postgres -q -d sytavan -f "$R/BEXXCMAI/schema.sql"
