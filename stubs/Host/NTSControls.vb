@@ -249,6 +249,8 @@ Public Class NTSCheckBox
     AddHandler b.Format, Sub(s, e) e.Value = (Convert.ToString(e.Value) = NTSCheckValue)
     AddHandler b.Parse, Sub(s, e) e.Value = If(CBool(e.Value), NTSCheckValue, NTSUnCheckValue)
     DataBindings.Add(b)
+    ' Mono's bindings miss a row's values changing under them (RejectChanges): read them again.
+    AddHandler bs.ListChanged, Sub() b.ReadValue()
   End Sub
 End Class
 
