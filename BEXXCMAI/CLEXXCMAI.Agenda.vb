@@ -124,13 +124,13 @@ Partial Public Class CLEXXCMAI
         Using cn As Npgsql.NpgsqlConnection = oApp.OpenDb(), tr As Npgsql.NpgsqlTransaction = cn.BeginTransaction()
           For Each dr As DataRow In dttMod.Rows
             If dr.RowState <> DataRowState.Added Then
-              Esegui(cn, "DELETE FROM acccrm WHERE codditt = @p0 AND opcr_opnomeprop = @p1 AND opcr_opnome = @p2",
-                     dr("codditt", DataRowVersion.Original), dr("opcr_opnomeprop", DataRowVersion.Original), dr("opcr_opnome", DataRowVersion.Original))
+              Comando(cn, tr, "DELETE FROM acccrm WHERE codditt = @p0 AND opcr_opnomeprop = @p1 AND opcr_opnome = @p2",
+                          dr("codditt", DataRowVersion.Original), dr("opcr_opnomeprop", DataRowVersion.Original), dr("opcr_opnome", DataRowVersion.Original))
             End If
             If dr.RowState <> DataRowState.Deleted Then
-              Esegui(cn, "INSERT INTO acccrm (codditt, opcr_opnomeprop, opcr_opnome) VALUES (@p0, @p1, @p2)",
-                     If(NTSCStr(dr("codditt")) = "", strDitta, NTSCStr(dr("codditt"))), If(NTSCStr(dr("opcr_opnomeprop")) = "", oApp.User.Nome, NTSCStr(dr("opcr_opnomeprop"))),
-                     NTSCStr(dr("opcr_opnome")).Trim)
+              Comando(cn, tr, "INSERT INTO acccrm (codditt, opcr_opnomeprop, opcr_opnome) VALUES (@p0, @p1, @p2)",
+                          If(NTSCStr(dr("codditt")) = "", strDitta, NTSCStr(dr("codditt"))), If(NTSCStr(dr("opcr_opnomeprop")) = "", oApp.User.Nome, NTSCStr(dr("opcr_opnomeprop"))),
+                          NTSCStr(dr("opcr_opnome")).Trim)
             End If
           Next
           tr.Commit()
@@ -142,15 +142,6 @@ Partial Public Class CLEXXCMAI
       Return Errore(ex)
     End Try
   End Function
-
-  Private Sub Esegui(ByVal cn As Npgsql.NpgsqlConnection, ByVal strSQL As String, ByVal ParamArray args() As Object)
-    Using cmd As New Npgsql.NpgsqlCommand(strSQL, cn)
-      For i As Integer = 0 To args.Length - 1
-        cmd.Parameters.AddWithValue("p" & i, args(i))
-      Next
-      cmd.ExecuteNonQuery()
-    End Using
-  End Sub
 
   ' Drops the changes of the row at nPosizione of the held table seen through the filter strFiltro.
   Public Overridable Function Ripristina(ByVal nPosizione As Integer, ByVal strFiltro As String) As Boolean
