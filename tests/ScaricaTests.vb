@@ -1,0 +1,163 @@
+' [download]: send/receive, POP3 and IMAP download, download again, rules on arrival, against the
+' local Dovecot (users pop@localhost and imap@localhost; maildirs under SYTAVAN_MAILDIR).
+Imports System.IO
+
+Public Class ScaricaTests
+
+  ' Empties the user's maildir and puts the given test messages (tests/eml) in its folder
+  ' (strCartella "" = INBOX, else a Maildir++ subfolder), owned by Dovecot's user.
+  Private Shared Sub Casella(ByVal strUtente As String, ByVal bSvuota As Boolean, ByVal strCartella As String, ByVal ParamArray arEml() As String)
+    Dim strDir As String = Path.Combine(CLE__APP.NzEnv("SYTAVAN_MAILDIR", "/tmp/srv/mail"), "home", strUtente, "Maildir")
+    If bSvuota AndAlso Directory.Exists(strDir) Then Directory.Delete(strDir, True)
+    If strCartella <> "" Then strDir = Path.Combine(strDir, "." & strCartella)
+    For Each s As String In {"new", "cur", "tmp"}
+      Directory.CreateDirectory(Path.Combine(strDir, s))
+    Next
+    For Each strEml As String In arEml
+      File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "eml", strEml), Path.Combine(strDir, "new", Guid.NewGuid.ToString("N") & ".eml"))
+    Next
+    Process.Start("chown", "-R dovecot:dovecot " & Path.Combine(CLE__APP.NzEnv("SYTAVAN_MAILDIR", "/tmp/srv/mail"), "home", strUtente)).WaitForExit()
+  End Sub
+
+  ' The mail control started in its child window as the program starts it (message boxes answered by the queue).
+  Private Shared Function Posta(ByVal oApp As CLE__APP) As NTSXXCMAI
+    CLE__APP.Risposte = New Queue(Of Object)
+    Dim frm As FRM__CHIL = Program.ApriPosta(New CLE__MENU(oApp))
+    frm.Show()
+    Application.DoEvents()
+    Return CType(frm.Controls(0), NTSXXCMAI)
+  End Function
+
+  ' The entity created and started by name as the control creates it.
+  Private Shared Function Entita(ByVal oApp As CLE__APP) As CLEXXCMAI
+    Dim obj As Object = Nothing
+    Assert.True(CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNXXCMAI", "BEXXCMAI", obj, "", False, "", ""))
+    Assert.True(CType(obj, CLEXXCMAI).Init(oApp, Nothing, Nothing, "Visualizzazione e-mail", False, "", ""))
+    Return CType(obj, CLEXXCMAI)
+  End Function
+
+  Private Shared Function Valore(ByVal oApp As CLE__APP, ByVal strSQL As String, ByVal ParamArray args() As Object) As String
+    Return Convert.ToString(oApp.DbScalar(strSQL, args))
+  End Function
+
+  <Fact>
+  Public Sub InviaRicevi_ScaricaOgniIndirizzoEAggiornaAlberoELista()
+    Dim oApp As CLE__APP = NuovaApp()
+    NuovoAccount(oApp, "pop@localhost")
+    NuovoAccount(oApp, "imap@localhost", "IMAP", "DITTA2")
+    Casella("pop@localhost", True, "", "2_oggetto_accentato.eml")
+    Casella("imap@localhost", True, "", "3_ricevuta.eml")
+    Dim ctl As NTSXXCMAI = Posta(oApp)
+    Try
+      ctl.tlbInviaRicevi_ItemClick(Nothing, Nothing)
+
+      Assert.Equal("Posta in arrivo", Valore(oApp, "SELECT em_cartella FROM emails WHERE em_mailserver = 'pop@localhost'"))
+      Assert.Equal("INBOX", Valore(oApp, "SELECT em_cartella FROM emails WHERE em_mailserver = 'imap@localhost'"))
+      Assert.True(ctl.tvCartelle.Nodes(0).Nodes("imap@localhost").Nodes.ContainsKey("INBOX"))
+      Assert.Equal("Posta in arrivo", ctl.tvCartelle.SelectedNode.Name)
+      Assert.Equal(1, ctl.dsCmai.Tables("EMAILS").Rows.Count)
+    Finally
+      ctl.FindForm.Dispose()
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub Pop3_NuoveUnaVolta_NonLeCancellate_ServerSvuotatoSeNonLeTiene()
+    Dim oApp As CLE__APP = NuovaApp()
+    NuovoAccount(oApp, "pop@localhost")
+    Casella("pop@localhost", True, "", "1_html_allegato.eml", "2_oggetto_accentato.eml", "3_ricevuta.eml")
+    Dim oCle As CLEXXCMAI = Entita(oApp)
+
+    Assert.True(oCle.Scarica("pop@localhost"))
+    Dim dt As DataTable = oApp.DbFill("SELECT * FROM emails ORDER BY em_dtorsent")
+    Assert.Equal(3, dt.Rows.Count)
+    Assert.All(dt.Rows.Cast(Of DataRow), Sub(dr) Assert.Equal("N|Posta in arrivo|DITTA1", dr("em_letta") & "|" & dr("em_cartella") & "|" & dr("codditt")))
+    Assert.Contains("<b>l'offerta</b>", CStr(dt.Rows(0)("em_testo")))
+    Assert.Equal("Nicolò Verdì|nicolo@fornitore.com|Perché la consegna è in ritardo?|ufficio@ditta.it;capo@ditta.it|1",
+                 String.Join("|", {"em_nomemitt", "em_mitt", "em_oggetto", "em_cc", "em_prior"}.Select(Function(c) CStr(dt.Rows(1)(c)))))
+    Assert.Equal("S5", CStr(dt.Rows(2)("em_notifica")) & CStr(dt.Rows(2)("em_prior")))
+    Dim drAll As DataRow = oApp.DbFill("SELECT * FROM emailall WHERE em_id = @p0", dt.Rows(0)("em_id")).Rows(0)
+    Assert.Equal("offerta 2024.txt", drAll("eal_nome"))
+    Assert.StartsWith("Riga 1: tavolo 100 EUR", File.ReadAllText(CStr(drAll("eal_file"))))
+
+    ' deleted here for good (what a delete leaves), then a second run: nothing is fetched twice
+    oApp.DbExec("INSERT INTO emailuid SELECT em_mailserver, em_idmsgserver FROM emails WHERE em_id = @p0; DELETE FROM emails WHERE em_id = @p0", dt.Rows(2)("em_id"))
+    Assert.True(oCle.Scarica("pop@localhost"))
+    Assert.Equal("2", Valore(oApp, "SELECT count(*) FROM emails"))
+
+    ' the account no longer keeps the mail on the server
+    Dim strMaildir As String = Path.Combine(CLE__APP.NzEnv("SYTAVAN_MAILDIR", "/tmp/srv/mail"), "home", "pop@localhost", "Maildir")
+    Assert.Equal(3, Directory.GetFiles(strMaildir, "*", SearchOption.AllDirectories).Count(Function(f) f.Contains(Path.DirectorySeparatorChar & "new" & Path.DirectorySeparatorChar) OrElse f.Contains(Path.DirectorySeparatorChar & "cur" & Path.DirectorySeparatorChar)))
+    oApp.DbExec("UPDATE emailacc SET em_lascia = 'N'")
+    Assert.True(oCle.Scarica("pop@localhost"))
+    Assert.Equal("2", Valore(oApp, "SELECT count(*) FROM emails"))
+    Assert.Empty(Directory.GetFiles(Path.Combine(strMaildir, "new")).Concat(Directory.GetFiles(Path.Combine(strMaildir, "cur"))))
+  End Sub
+
+  <Fact>
+  Public Sub SincImap_CartelleDelServerNellAlberoConLaLoroPosta()
+    Dim oApp As CLE__APP = NuovaApp()
+    NuovoAccount(oApp, "imap@localhost", "IMAP")
+    Casella("imap@localhost", True, "", "1_html_allegato.eml")
+    Dim ctl As NTSXXCMAI = Posta(oApp)
+    Try
+      ctl.tlbInviaRicevi_ItemClick(Nothing, Nothing)
+      ' a new folder on the server, with mail
+      Casella("imap@localhost", False, "Lavoro", "2_oggetto_accentato.eml", "3_ricevuta.eml")
+      ctl.tlbSincImap_ItemClick(Nothing, Nothing)
+
+      Assert.Equal("Archivio storico Business|Bozze Business|INBOX|Lavoro", String.Join("|", oApp.DbFill("SELECT ed_cartella FROM emaildir ORDER BY 1").Rows.Cast(Of DataRow).Select(Function(dr) dr(0))))
+      Assert.Equal("INBOX:1|Lavoro:2", String.Join("|", oApp.DbFill("SELECT em_cartella || ':' || count(*) FROM emails GROUP BY em_cartella ORDER BY 1").Rows.Cast(Of DataRow).Select(Function(dr) dr(0))))
+      Assert.Matches("^Lavoro\|\d+\|1$", Valore(oApp, "SELECT min(em_idmsgserver) FROM emails WHERE em_cartella = 'Lavoro'"))
+      Assert.True(ctl.tvCartelle.Nodes(0).Nodes("imap@localhost").Nodes.ContainsKey("Lavoro"))
+      Assert.Equal("INBOX", ctl.tvCartelle.SelectedNode.Name)
+
+      ' again: nothing twice
+      ctl.tlbSincImap_ItemClick(Nothing, Nothing)
+      Assert.Equal("3", Valore(oApp, "SELECT count(*) FROM emails"))
+    Finally
+      ctl.FindForm.Dispose()
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub Riscarica_RimetteIlContenutoTenendoIdCartellaEFlag()
+    Dim oApp As CLE__APP = NuovaApp()
+    NuovoAccount(oApp, "pop@localhost")
+    Casella("pop@localhost", True, "", "1_html_allegato.eml")
+    Dim ctl As NTSXXCMAI = Posta(oApp)
+    Try
+      ctl.oCleCmai.Scarica("pop@localhost")
+      oApp.DbExec("UPDATE emails SET em_testo = 'rovinato', em_oggetto = '', em_letta = 'S', em_inoltrrepl = 'S'; DELETE FROM emailall")
+      Dim strId As String = Valore(oApp, "SELECT em_id FROM emails")
+      ctl.tvCartelle.SelectedNode = ctl.tvCartelle.Nodes(0).Nodes("pop@localhost").Nodes("Cestino")
+      ctl.tvCartelle.SelectedNode = ctl.tvCartelle.Nodes(0).Nodes("pop@localhost").Nodes("Posta in arrivo")
+
+      ctl.tlbRiscarica_ItemClick(Nothing, Nothing)
+
+      Assert.Equal(strId & "|Offerta con allegato|Posta in arrivo|S|S", Valore(oApp, "SELECT em_id || '|' || em_oggetto || '|' || em_cartella || '|' || em_letta || '|' || em_inoltrrepl FROM emails"))
+      Assert.Contains("l'offerta", Valore(oApp, "SELECT em_testo FROM emails"))
+      Assert.Equal("offerta 2024.txt", Valore(oApp, "SELECT eal_nome FROM emailall"))
+      Assert.Equal(CInt(strId), ctl.ceXxvmai.lIdEmail)
+    Finally
+      ctl.FindForm.Dispose()
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub Regole_SpostanoSoloLaPostaAppenaArrivata()
+    Dim oApp As CLE__APP = NuovaApp()
+    NuovoAccount(oApp, "pop@localhost")
+    Casella("pop@localhost", True, "", "2_oggetto_accentato.eml", "3_ricevuta.eml")
+    Dim oCle As CLEXXCMAI = Entita(oApp)
+    oApp.DbExec("INSERT INTO emaildir (codditt, ed_mailserver, ed_cartella, ed_liv1) VALUES ('DITTA1', 'pop@localhost', 'Fornitori', 'Fornitori');" &
+                "INSERT INTO regole (re_email, re_cond, re_valcond, re_valazione) VALUES ('pop@localhost', 'TOG', 'Consegna', 'Fornitori');" &
+                "INSERT INTO emails (codditt, em_mailserver, em_cartella, em_oggetto) VALUES ('DITTA1', 'pop@localhost', 'Posta in arrivo', 'consegna vecchia')")
+
+    oCle.Scarica("pop@localhost")
+
+    Assert.Equal("Perché la consegna è in ritardo?:Fornitori|Richiesta conferma di lettura:Posta in arrivo|consegna vecchia:Posta in arrivo",
+                 String.Join("|", oApp.DbFill("SELECT em_oggetto || ':' || em_cartella FROM emails ORDER BY em_oggetto").Rows.Cast(Of DataRow).Select(Function(dr) dr(0))))
+  End Sub
+
+End Class
