@@ -4,6 +4,11 @@ Imports System.IO
 
 Public Class ScaricaTests
 
+  ' Message boxes are answered by the queue (errors only recorded).
+  Public Sub New()
+    CLE__APP.Risposte = New Queue(Of Object)
+  End Sub
+
   ' Empties the user's maildir and puts the given test messages (tests/eml) in its folder
   ' (strCartella "" = INBOX, else a Maildir++ subfolder), owned by Dovecot's user.
   Private Shared Sub Casella(ByVal strUtente As String, ByVal bSvuota As Boolean, ByVal strCartella As String, ByVal ParamArray arEml() As String)
@@ -19,23 +24,6 @@ Public Class ScaricaTests
     Process.Start("chown", "-R dovecot:dovecot " & Path.Combine(CLE__APP.NzEnv("SYTAVAN_MAILDIR", "/tmp/srv/mail"), "home", strUtente)).WaitForExit()
   End Sub
 
-  ' The mail control started in its child window as the program starts it (message boxes answered by the queue).
-  Private Shared Function Posta(ByVal oApp As CLE__APP) As NTSXXCMAI
-    CLE__APP.Risposte = New Queue(Of Object)
-    Dim frm As FRM__CHIL = Program.ApriPosta(New CLE__MENU(oApp))
-    frm.Show()
-    Application.DoEvents()
-    Return CType(frm.Controls(0), NTSXXCMAI)
-  End Function
-
-  ' The entity created and started by name as the control creates it.
-  Private Shared Function Entita(ByVal oApp As CLE__APP) As CLEXXCMAI
-    Dim obj As Object = Nothing
-    Assert.True(CLN__STD.NTSIstanziaDll(oApp.ServerDir, oApp.NetDir, "BNXXCMAI", "BEXXCMAI", obj, "", False, "", ""))
-    Assert.True(CType(obj, CLEXXCMAI).Init(oApp, Nothing, Nothing, "Visualizzazione e-mail", False, "", ""))
-    Return CType(obj, CLEXXCMAI)
-  End Function
-
   Private Shared Function Valore(ByVal oApp As CLE__APP, ByVal strSQL As String, ByVal ParamArray args() As Object) As String
     Return Convert.ToString(oApp.DbScalar(strSQL, args))
   End Function
@@ -47,7 +35,7 @@ Public Class ScaricaTests
     NuovoAccount(oApp, "imap@localhost", "IMAP", "DITTA2")
     Casella("pop@localhost", True, "", "2_oggetto_accentato.eml")
     Casella("imap@localhost", True, "", "3_ricevuta.eml")
-    Dim ctl As NTSXXCMAI = Posta(oApp)
+    Dim ctl As NTSXXCMAI = ApriPosta(oApp)
     Try
       ctl.tlbInviaRicevi_ItemClick(Nothing, Nothing)
 
@@ -57,7 +45,7 @@ Public Class ScaricaTests
       Assert.Equal("Posta in arrivo", ctl.tvCartelle.SelectedNode.Name)
       Assert.Equal(1, ctl.dsCmai.Tables("EMAILS").Rows.Count)
     Finally
-      ctl.FindForm.Dispose()
+      ctl.FindForm.Close()
     End Try
   End Sub
 
@@ -66,7 +54,7 @@ Public Class ScaricaTests
     Dim oApp As CLE__APP = NuovaApp()
     NuovoAccount(oApp, "pop@localhost")
     Casella("pop@localhost", True, "", "1_html_allegato.eml", "2_oggetto_accentato.eml", "3_ricevuta.eml")
-    Dim oCle As CLEXXCMAI = Entita(oApp)
+    Dim oCle As CLEXXCMAI = NuovaEntity(oApp)
 
     Assert.True(oCle.Scarica("pop@localhost"))
     Dim dt As DataTable = oApp.DbFill("SELECT * FROM emails ORDER BY em_dtorsent")
@@ -97,26 +85,29 @@ Public Class ScaricaTests
   <Fact>
   Public Sub SincImap_CartelleDelServerNellAlberoConLaLoroPosta()
     Dim oApp As CLE__APP = NuovaApp()
-    NuovoAccount(oApp, "imap@localhost", "IMAP")
+    NuovoAccount(oApp, "pop@localhost")
+    NuovoAccount(oApp, "imap@localhost", "IMAP", "DITTA2")
+    Casella("pop@localhost", True, "")
     Casella("imap@localhost", True, "", "1_html_allegato.eml")
-    Dim ctl As NTSXXCMAI = Posta(oApp)
+    Dim ctl As NTSXXCMAI = ApriPosta(oApp)
     Try
       ctl.tlbInviaRicevi_ItemClick(Nothing, Nothing)
-      ' a new folder on the server, with mail
+      ' a new folder on the server, with mail; the sync from the IMAP inbox
       Casella("imap@localhost", False, "Lavoro", "2_oggetto_accentato.eml", "3_ricevuta.eml")
+      ctl.tvCartelle.SelectedNode = ctl.tvCartelle.Nodes(0).Nodes("imap@localhost").Nodes("INBOX")
       ctl.tlbSincImap_ItemClick(Nothing, Nothing)
 
-      Assert.Equal("Archivio storico Business|Bozze Business|INBOX|Lavoro", String.Join("|", oApp.DbFill("SELECT ed_cartella FROM emaildir ORDER BY 1").Rows.Cast(Of DataRow).Select(Function(dr) dr(0))))
+      Assert.Equal("Archivio storico Business|Bozze Business|INBOX|Lavoro", String.Join("|", oApp.DbFill("SELECT ed_cartella FROM emaildir WHERE ed_mailserver = 'imap@localhost' ORDER BY 1").Rows.Cast(Of DataRow).Select(Function(dr) dr(0))))
       Assert.Equal("INBOX:1|Lavoro:2", String.Join("|", oApp.DbFill("SELECT em_cartella || ':' || count(*) FROM emails GROUP BY em_cartella ORDER BY 1").Rows.Cast(Of DataRow).Select(Function(dr) dr(0))))
       Assert.Matches("^Lavoro\|\d+\|1$", Valore(oApp, "SELECT min(em_idmsgserver) FROM emails WHERE em_cartella = 'Lavoro'"))
       Assert.True(ctl.tvCartelle.Nodes(0).Nodes("imap@localhost").Nodes.ContainsKey("Lavoro"))
-      Assert.Equal("INBOX", ctl.tvCartelle.SelectedNode.Name)
+      Assert.Equal("imap@localhost\INBOX", ctl.tvCartelle.SelectedNode.Parent.Name & "\" & ctl.tvCartelle.SelectedNode.Name)
 
       ' again: nothing twice
       ctl.tlbSincImap_ItemClick(Nothing, Nothing)
       Assert.Equal("3", Valore(oApp, "SELECT count(*) FROM emails"))
     Finally
-      ctl.FindForm.Dispose()
+      ctl.FindForm.Close()
     End Try
   End Sub
 
@@ -125,7 +116,7 @@ Public Class ScaricaTests
     Dim oApp As CLE__APP = NuovaApp()
     NuovoAccount(oApp, "pop@localhost")
     Casella("pop@localhost", True, "", "1_html_allegato.eml")
-    Dim ctl As NTSXXCMAI = Posta(oApp)
+    Dim ctl As NTSXXCMAI = ApriPosta(oApp)
     Try
       ctl.oCleCmai.Scarica("pop@localhost")
       oApp.DbExec("UPDATE emails SET em_testo = 'rovinato', em_oggetto = '', em_letta = 'S', em_inoltrrepl = 'S'; DELETE FROM emailall")
@@ -140,7 +131,7 @@ Public Class ScaricaTests
       Assert.Equal("offerta 2024.txt", Valore(oApp, "SELECT eal_nome FROM emailall"))
       Assert.Equal(CInt(strId), ctl.ceXxvmai.lIdEmail)
     Finally
-      ctl.FindForm.Dispose()
+      ctl.FindForm.Close()
     End Try
   End Sub
 
@@ -149,7 +140,7 @@ Public Class ScaricaTests
     Dim oApp As CLE__APP = NuovaApp()
     NuovoAccount(oApp, "pop@localhost")
     Casella("pop@localhost", True, "", "2_oggetto_accentato.eml", "3_ricevuta.eml")
-    Dim oCle As CLEXXCMAI = Entita(oApp)
+    Dim oCle As CLEXXCMAI = NuovaEntity(oApp)
     oApp.DbExec("INSERT INTO emaildir (codditt, ed_mailserver, ed_cartella, ed_liv1) VALUES ('DITTA1', 'pop@localhost', 'Fornitori', 'Fornitori');" &
                 "INSERT INTO regole (re_email, re_cond, re_valcond, re_valazione) VALUES ('pop@localhost', 'TOG', 'Consegna', 'Fornitori');" &
                 "INSERT INTO emails (codditt, em_mailserver, em_cartella, em_oggetto) VALUES ('DITTA1', 'pop@localhost', 'Posta in arrivo', 'consegna vecchia')")
