@@ -9,10 +9,14 @@ Public Class ScaricaTests
     CLE__APP.Risposte = New Queue(Of Object)
   End Sub
 
+  Private Shared Function Maildir(ByVal strUtente As String) As String
+    Return Path.Combine(CLE__APP.NzEnv("SYTAVAN_MAILDIR", "/tmp/srv/mail"), "home", strUtente, "Maildir")
+  End Function
+
   ' Empties the user's maildir and puts the given test messages (tests/eml) in its folder
   ' (strCartella "" = INBOX, else a Maildir++ subfolder), owned by Dovecot's user.
   Private Shared Sub Casella(ByVal strUtente As String, ByVal bSvuota As Boolean, ByVal strCartella As String, ByVal ParamArray arEml() As String)
-    Dim strDir As String = Path.Combine(CLE__APP.NzEnv("SYTAVAN_MAILDIR", "/tmp/srv/mail"), "home", strUtente, "Maildir")
+    Dim strDir As String = Maildir(strUtente)
     If bSvuota AndAlso Directory.Exists(strDir) Then Directory.Delete(strDir, True)
     If strCartella <> "" Then strDir = Path.Combine(strDir, "." & strCartella)
     For Each s As String In {"new", "cur", "tmp"}
@@ -21,7 +25,7 @@ Public Class ScaricaTests
     For Each strEml As String In arEml
       File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "eml", strEml), Path.Combine(strDir, "new", Guid.NewGuid.ToString("N") & ".eml"))
     Next
-    Process.Start("chown", "-R dovecot:dovecot " & Path.Combine(CLE__APP.NzEnv("SYTAVAN_MAILDIR", "/tmp/srv/mail"), "home", strUtente)).WaitForExit()
+    Process.Start("chown", "-R dovecot:dovecot " & Path.GetDirectoryName(Maildir(strUtente))).WaitForExit()
   End Sub
 
   Private Shared Function Valore(ByVal oApp As CLE__APP, ByVal strSQL As String, ByVal ParamArray args() As Object) As String
@@ -73,13 +77,13 @@ Public Class ScaricaTests
     Assert.True(oCle.Scarica("pop@localhost"))
     Assert.Equal("2", Valore(oApp, "SELECT count(*) FROM emails"))
 
-    ' the account no longer keeps the mail on the server
-    Dim strMaildir As String = Path.Combine(CLE__APP.NzEnv("SYTAVAN_MAILDIR", "/tmp/srv/mail"), "home", "pop@localhost", "Maildir")
-    Assert.Equal(3, Directory.GetFiles(strMaildir, "*", SearchOption.AllDirectories).Count(Function(f) f.Contains(Path.DirectorySeparatorChar & "new" & Path.DirectorySeparatorChar) OrElse f.Contains(Path.DirectorySeparatorChar & "cur" & Path.DirectorySeparatorChar)))
+    ' kept on the server; then the account no longer keeps it
+    Dim SulServer As Func(Of Integer) = Function() Directory.GetFiles(Path.Combine(Maildir("pop@localhost"), "new")).Length + Directory.GetFiles(Path.Combine(Maildir("pop@localhost"), "cur")).Length
+    Assert.Equal(3, SulServer())
     oApp.DbExec("UPDATE emailacc SET em_lascia = 'N'")
     Assert.True(oCle.Scarica("pop@localhost"))
     Assert.Equal("2", Valore(oApp, "SELECT count(*) FROM emails"))
-    Assert.Empty(Directory.GetFiles(Path.Combine(strMaildir, "new")).Concat(Directory.GetFiles(Path.Combine(strMaildir, "cur"))))
+    Assert.Equal(0, SulServer())
   End Sub
 
   <Fact>
