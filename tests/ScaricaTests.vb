@@ -28,6 +28,11 @@ Public Class ScaricaTests
     Process.Start("chown", "-R dovecot:dovecot " & Path.GetDirectoryName(Maildir(strUtente))).WaitForExit()
   End Sub
 
+  ' The lists show all mail, not the last months only (the test messages are old).
+  Private Shared Sub TuttoIlPeriodo(ByVal oApp As CLE__APP)
+    oApp.DbExec("INSERT INTO settings VALUES (@p0, 'BSXXCMAI', 'RECENT', '.', 'SoloFinoA', '9999')", oApp.User.Nome)
+  End Sub
+
   Private Shared Function Valore(ByVal oApp As CLE__APP, ByVal strSQL As String, ByVal ParamArray args() As Object) As String
     Return Convert.ToString(oApp.DbScalar(strSQL, args))
   End Function
@@ -39,6 +44,7 @@ Public Class ScaricaTests
     NuovoAccount(oApp, "imap@localhost", "IMAP", "DITTA2")
     Casella("pop@localhost", True, "", "2_oggetto_accentato.eml")
     Casella("imap@localhost", True, "", "3_ricevuta.eml")
+    TuttoIlPeriodo(oApp)
     Dim ctl As NTSXXCMAI = ApriPosta(oApp)
     Try
       ctl.tlbInviaRicevi_ItemClick(Nothing, Nothing)
@@ -120,6 +126,7 @@ Public Class ScaricaTests
     Dim oApp As CLE__APP = NuovaApp()
     NuovoAccount(oApp, "pop@localhost")
     Casella("pop@localhost", True, "", "1_html_allegato.eml")
+    TuttoIlPeriodo(oApp)
     Dim ctl As NTSXXCMAI = ApriPosta(oApp)
     Try
       ctl.oCleCmai.Scarica("pop@localhost")
