@@ -11,8 +11,6 @@ Public Module Ambiente
   ' Creates an empty database with BEXXCMAI/schema.sql and returns an application object on it.
   Public Function NuovaApp(Optional ByVal strOperat As String = "mario", Optional ByVal strDitta As String = "DITTA1") As CLE__APP
     Dim strDb As String = "t_" & Guid.NewGuid.ToString("N").Substring(0, 12)
-    ' The idle connections of the earlier tests' databases close: else the suite fills the server.
-    NpgsqlConnection.ClearAllPools()
     Using cn As New NpgsqlConnection(strServer & ";Database=postgres")
       cn.Open()
       Using cmd As New NpgsqlCommand("CREATE DATABASE " & strDb, cn)
