@@ -218,6 +218,10 @@ Public Class ListeTests
     Mail("Posta in arrivo", "Vecchia", "S", 2)
     Dim ctl As NTSXXCMAI = Avvia()
     Mail("Posta in arrivo", "Nuova", "N", 0)
+    ' Mono's balloon needs the tray icon's window made first, else it throws before the list refresh.
+    ctl.NotifyIcon1.Icon = SystemIcons.Information
+    ctl.NotifyIcon1.Visible = True
+    Application.DoEvents()
     ctl.tmAggiorna_Tick(Nothing, Nothing)
     Assert.Equal("Nuova", ctl.grvCmai.GetDataRow(0)("em_oggetto"))
     Assert.Equal(2, ctl.grvCmai.RowCount)
