@@ -65,6 +65,7 @@ Namespace Global.DevExpress.XtraBars
     Private _enabled As Boolean = True
     Private _visible As Boolean = True
     Private _glyph As Image
+    Private _glyphPath As String = ""
     Friend ReadOnly Shown As New List(Of ToolStripItem)
     Public Property Alignment As BarItemLinkAlignment
     Public Property Description As String
@@ -112,6 +113,24 @@ Namespace Global.DevExpress.XtraBars
       Set(ByVal value As Image)
         _glyph = value
         UpdateShown()
+      End Set
+    End Property
+
+    ' The host's items (NTSBar*Item) set it: that image file ("\" or "/" path) becomes the Glyph when
+    ' it is there. Read from memory, since Image.FromFile ignores MONO_IOMAP.
+    Public Property GlyphPath As String
+      Get
+        Return _glyphPath
+      End Get
+      Set(ByVal value As String)
+        _glyphPath = value
+        If String.IsNullOrWhiteSpace(value) Then Exit Property
+        Dim strFile As String = value.Replace("\"c, "/"c)
+        If Not IO.File.Exists(strFile) Then Exit Property
+        Try
+          Glyph = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(strFile)))
+        Catch ex As Exception
+        End Try
       End Set
     End Property
 

@@ -1,21 +1,6 @@
 ' Stand-in for the host's bars and menus (NTSBarManager, NTSBar, NTSBar*Item, NTSPopupMenu) on the control library stand-in's bars.
 Imports DevExpress.XtraBars
 
-Friend Module NTSGlyph
-  ' The image of a glyph file ("\" or "/" paths); Nothing when the path is blank, the file is
-  ' missing or is no image. Read from memory, since Image.FromFile ignores MONO_IOMAP.
-  Friend Function NTSCaricaGlyph(ByVal strPath As String) As Image
-    If String.IsNullOrWhiteSpace(strPath) Then Return Nothing
-    strPath = strPath.Replace("\"c, "/"c)
-    If Not IO.File.Exists(strPath) Then Return Nothing
-    Try
-      Return Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(strPath)))
-    Catch ex As Exception
-      Return Nothing
-    End Try
-  End Function
-End Module
-
 Public Class NTSBarManager
   Inherits BarManager
 End Class
@@ -29,35 +14,11 @@ End Class
 
 Public Class NTSBarButtonItem
   Inherits BarItem
-  Private _glyphPath As String = ""
-  ' Setting it loads that image as the Glyph when the file is there.
-  Public Property GlyphPath As String
-    Get
-      Return _glyphPath
-    End Get
-    Set(ByVal value As String)
-      _glyphPath = value
-      Dim img As Image = NTSCaricaGlyph(value)
-      If img IsNot Nothing Then Glyph = img
-    End Set
-  End Property
 End Class
 
 Public Class NTSBarSubItem
   Inherits BarItem
-  Private _glyphPath As String = ""
   Public ReadOnly Property LinksPersistInfo As New List(Of LinkPersistInfo)
-
-  Public Property GlyphPath As String
-    Get
-      Return _glyphPath
-    End Get
-    Set(ByVal value As String)
-      _glyphPath = value
-      Dim img As Image = NTSCaricaGlyph(value)
-      If img IsNot Nothing Then Glyph = img
-    End Set
-  End Property
 
   Protected Overrides ReadOnly Property SubLinks As List(Of LinkPersistInfo)
     Get
@@ -69,21 +30,9 @@ End Class
 ' With NTSIsCheckBox a click toggles Checked; CheckedChanged follows every change of Checked.
 Public Class NTSBarMenuItem
   Inherits BarItem
-  Private _glyphPath As String = ""
   Private _checked As Boolean
   Public Event CheckedChanged(ByVal sender As Object, ByVal e As ItemClickEventArgs)
   Public Property NTSIsCheckBox As Boolean
-
-  Public Property GlyphPath As String
-    Get
-      Return _glyphPath
-    End Get
-    Set(ByVal value As String)
-      _glyphPath = value
-      Dim img As Image = NTSCaricaGlyph(value)
-      If img IsNot Nothing Then Glyph = img
-    End Set
-  End Property
 
   Public Property Checked As Boolean
     Get
