@@ -29,7 +29,7 @@ Partial Public Class NTSXXCMAI
     ''' when it is already in a folder where moving makes no sense. The user must confirm first, and
     ''' the dialog defaults to No.
     ''' </summary>
-    Public Overridable Sub tlbCancella_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbCancella.ItemClick
+    Public Overridable Sub tlbCancella_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbCancella.ItemClick, tlbCancEmail.ItemClick
         ' Always True here and passed unchanged to every CancellaEmail call.
         Dim blnEliminaLaRigaSeAncoraAlServer As Boolean = True
         Dim SelRows() As DataRow

@@ -19,7 +19,7 @@ Partial Public Class NTSXXCMAI
     ''' FRMXXSCAR. Nothing is moved if the rows mix mail servers or any row is in a read-only
     ''' folder.
     ''' </summary>
-    Public Overridable Sub tlbSposta_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbSposta.ItemClick
+    Public Overridable Sub tlbSposta_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbSposta.ItemClick, tlbSpostaEmail.ItemClick
         Dim drCmai() As DataRow
         Dim drPosizione As DataRow
         Dim oFrmXXSCAR As FRMXXSCAR = Nothing
@@ -167,7 +167,7 @@ Partial Public Class NTSXXCMAI
     ''' Moves the selected user folder, with its subtree, under another folder. The store is updated
     ''' first, then the tree is patched in place.
     ''' </summary>
-    Public Overridable Sub tlbSpostaCartella_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbSpostaCartella.ItemClick
+    Public Overridable Sub tlbSpostaCartella_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbSpostaCartella.ItemClick, tlbMovDir.ItemClick
         Dim oFrmXXSCAR As FRMXXSCAR = Nothing
         Dim n As Integer
         Dim i As Integer
@@ -277,7 +277,7 @@ Partial Public Class NTSXXCMAI
     ''' Creates a subfolder under the selected node. The tree node is added only after the store
     ''' call returns True.
     ''' </summary>
-    Public Overridable Sub tlbNuovaCartella_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbNuovaCartella.ItemClick
+    Public Overridable Sub tlbNuovaCartella_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbNuovaCartella.ItemClick, tlbNewDir.ItemClick
         Dim strNomeCartella As String = ""
         Dim strCartella_tvCartelle As String = ""
         Dim strEmail_tvCartelle As String = ""

@@ -23,7 +23,7 @@ Partial Public Class NTSXXCMAI
 
 #Region "Toolbar"
 
-    Public Overridable Sub tlbCancellaCartella_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbCancellaCartella.ItemClick
+    Public Overridable Sub tlbCancellaCartella_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbCancellaCartella.ItemClick, tlbDelDir.ItemClick
         Dim strNomeImx As String = ""
         Dim intPos As Integer = 0
 
@@ -114,7 +114,7 @@ Partial Public Class NTSXXCMAI
 
     End Sub
 
-    Public Overridable Sub tlbRinominaCartella_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbRinominaCartella.ItemClick
+    Public Overridable Sub tlbRinominaCartella_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbRinominaCartella.ItemClick, tlbRinominaCart.ItemClick
         Dim strNomeNew As String = ""
         Dim cDataRen As New CLE__CLDP
 

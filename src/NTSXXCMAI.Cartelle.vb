@@ -122,32 +122,6 @@ Partial Public Class NTSXXCMAI
   End Sub
 #End Region
 
-#Region "Menu items joined to the toolbar handlers"
-  Public Overridable Sub tlbCancEmail_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles tlbCancEmail.ItemClick
-    tlbCancella_ItemClick(sender, e)
-  End Sub
-
-  Public Overridable Sub tlbSpostaEmail_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles tlbSpostaEmail.ItemClick
-    tlbSposta_ItemClick(sender, e)
-  End Sub
-
-  Public Overridable Sub tlbNewDir_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles tlbNewDir.ItemClick
-    tlbNuovaCartella_ItemClick(sender, e)
-  End Sub
-
-  Public Overridable Sub tlbRinominaCart_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles tlbRinominaCart.ItemClick
-    tlbRinominaCartella_ItemClick(sender, e)
-  End Sub
-
-  Public Overridable Sub tlbMovDir_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles tlbMovDir.ItemClick
-    tlbSpostaCartella_ItemClick(sender, e)
-  End Sub
-
-  Public Overridable Sub tlbDelDir_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles tlbDelDir.ItemClick
-    tlbCancellaCartella_ItemClick(sender, e)
-  End Sub
-#End Region
-
 #Region "Folder menu: sharing, empty trash"
   ''' <summary>
   ''' Opens the sharing dialog FRMXXCOND for the selected own folder (strPar1 mailbox, strPar2 folder path).

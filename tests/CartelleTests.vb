@@ -20,15 +20,7 @@ Public Class CartelleTests
   Private Function Avvia(Optional ByVal strOperat As String = "mario") As NTSXXCMAI
     Dim oApp2 As New CLE__APP With {.ConnectionString = oApp.ConnectionString, .Ditta = oApp.Ditta}
     oApp2.User.Nome = strOperat
-    Dim oMenu As New CLE__MENU(oApp2)
-    Dim frm As New FRM__CHIL With {.Size = New Size(1000, 700)}
-    frm.Init(oMenu, Nothing, oApp2.Ditta)
-    Dim ctl As New NTSXXCMAI With {.Dock = DockStyle.Fill}
-    frm.Controls.Add(ctl)
-    ctl.NTSSetParam(oMenu, "", "BNXXCMAI", Nothing)
-    frm.Show()
-    Application.DoEvents()
-    Return ctl
+    Return ApriPosta(oApp2)
   End Function
 
   Private Shared Function Nodo(ByVal ctl As NTSXXCMAI, ByVal ParamArray arNomi() As String) As TreeNode
@@ -89,10 +81,10 @@ Public Class CartelleTests
     Nodo(ctl, "mario@x.it")
     For i As Integer = 1 To 3
       Rispondi(arNomi(i - 1))
-      ctl.tlbNewDir_ItemClick(Nothing, Nothing)
+      ctl.tlbNuovaCartella_ItemClick(Nothing, Nothing)
       Assert.Equal(CStr(i), Nodo(ctl, {"mario@x.it"}.Concat(arNomi.Take(i)).ToArray).Tag.ToString)
     Next
-    ctl.tlbNewDir_ItemClick(Nothing, Nothing)
+    ctl.tlbNuovaCartella_ItemClick(Nothing, Nothing)
     Assert.Contains("Impossibile creare una sottocartella nella posizione selezionata", CLE__APP.Messaggi)
     Assert.Equal({"Clienti", "Clienti\Anni", "Clienti\Anni\2024"}, Elenco("SELECT ed_cartella FROM emaildir WHERE ed_liv1 = 'Clienti' ORDER BY 1"))
   End Sub
@@ -106,7 +98,7 @@ Public Class CartelleTests
     Dim ctl As NTSXXCMAI = Avvia()
     Nodo(ctl, "mario@x.it", "Clienti")
     Rispondi("Fornitori")
-    ctl.tlbRinominaCart_ItemClick(Nothing, Nothing)
+    ctl.tlbRinominaCartella_ItemClick(Nothing, Nothing)
 
     Assert.NotNull(Nodo(ctl, "mario@x.it", "Fornitori", "Anni"))
     Assert.Equal({"Fornitori", "Fornitori\Anni"}, Elenco("SELECT ed_cartella FROM emaildir WHERE ed_cartella LIKE 'F%' ORDER BY 1"))
@@ -122,7 +114,7 @@ Public Class CartelleTests
     Dim lId As Integer = Mail("Clienti\Anni")
     Dim ctl As NTSXXCMAI = Avvia()
     Nodo(ctl, "mario@x.it", "Clienti")
-    ConDialogo(Of FRMXXSCAR)(Sub() ctl.tlbMovDir_ItemClick(Nothing, Nothing),
+    ConDialogo(Of FRMXXSCAR)(Sub() ctl.tlbSpostaCartella_ItemClick(Nothing, Nothing),
                              Sub(frm)
                                ' the subtree has 2 levels: only top-level folders outside it may take it
                                Assert.DoesNotContain(frm.dttScar.Rows.Cast(Of DataRow), Function(r) CStr(r("ed_cartella")).StartsWith("Clienti"))
@@ -146,7 +138,7 @@ Public Class CartelleTests
     Dim nodoCasella As TreeNode = Nodo(ctl, "mario@x.it")
     Nodo(ctl, "mario@x.it", "Clienti")
     Rispondi(DialogResult.Yes)
-    ctl.tlbDelDir_ItemClick(Nothing, Nothing)
+    ctl.tlbCancellaCartella_ItemClick(Nothing, Nothing)
 
     Assert.Null(nodoCasella.Nodes("Clienti"))
     Assert.Empty(Elenco("SELECT ed_cartella FROM emaildir WHERE ed_liv1 = 'Clienti' UNION ALL SELECT eda_cartella FROM emaildac UNION ALL SELECT em_cartella FROM emails"))
@@ -158,9 +150,9 @@ Public Class CartelleTests
     Dim ctl As NTSXXCMAI = Avvia()
     Nodo(ctl, "mario@x.it", "Cestino")
     Rispondi("Rifiuti")
-    ctl.tlbRinominaCart_ItemClick(Nothing, Nothing)
+    ctl.tlbRinominaCartella_ItemClick(Nothing, Nothing)
     Rispondi(DialogResult.Yes)
-    ctl.tlbDelDir_ItemClick(Nothing, Nothing)
+    ctl.tlbCancellaCartella_ItemClick(Nothing, Nothing)
     Assert.NotNull(Nodo(ctl, "mario@x.it", "Cestino"))
     ' nor through the entity
     Assert.False(ctl.oCleCmai.RinominaCartella("mario", "DITTA1", "Rifiuti", "Posta in arrivo", "", ""))
@@ -193,15 +185,15 @@ Public Class CartelleTests
     Cartelle("INBOX", "Archivio storico Business")
     Dim ctl As NTSXXCMAI = Avvia()
     Nodo(ctl, "mario@x.it", "INBOX")
-    ctl.tlbNewDir_ItemClick(Nothing, Nothing)
-    ctl.tlbRinominaCart_ItemClick(Nothing, Nothing)
-    ctl.tlbMovDir_ItemClick(Nothing, Nothing)
+    ctl.tlbNuovaCartella_ItemClick(Nothing, Nothing)
+    ctl.tlbRinominaCartella_ItemClick(Nothing, Nothing)
+    ctl.tlbSpostaCartella_ItemClick(Nothing, Nothing)
     Assert.Equal(3, CLE__APP.Messaggi.Where(Function(s) s.Contains("IMAP")).Count)
     Nodo(ctl, "mario@x.it", "Archivio storico Business")
     Rispondi("Trash")
-    ctl.tlbNewDir_ItemClick(Nothing, Nothing)
+    ctl.tlbNuovaCartella_ItemClick(Nothing, Nothing)
     Rispondi("2024")
-    ctl.tlbNewDir_ItemClick(Nothing, Nothing)
+    ctl.tlbNuovaCartella_ItemClick(Nothing, Nothing)
     Assert.Equal({"Archivio storico Business\2024"}, Elenco("SELECT ed_cartella FROM emaildir WHERE ed_liv2 <> ''"))
   End Sub
 #End Region
@@ -260,7 +252,7 @@ Public Class CartelleTests
     Dim ctl As NTSXXCMAI = Avvia()
     Nodo(ctl, "mario@x.it", "Posta in arrivo")
     Rispondi(DialogResult.Yes)
-    ctl.tlbCancEmail_ItemClick(Nothing, Nothing)
+    ctl.tlbCancella_ItemClick(Nothing, Nothing)
     Assert.Equal("Cestino", CartellaDi(a))
 
     Nodo(ctl, "mario@x.it", "Cestino")
@@ -268,7 +260,7 @@ Public Class CartelleTests
       dr("xx_sel") = "S"
     Next
     Rispondi(DialogResult.Yes)
-    ctl.tlbCancEmail_ItemClick(Nothing, Nothing)
+    ctl.tlbCancella_ItemClick(Nothing, Nothing)
     Assert.Contains(CLE__APP.Messaggi, Function(s) s.EndsWith("Verranno cancellate 2 email"))
     Assert.Empty(Elenco("SELECT em_cartella FROM emails"))
     Assert.Equal(0, ctl.dsCmai.Tables("EMAILS").Rows.Count)
@@ -280,7 +272,7 @@ Public Class CartelleTests
     Dim a As Integer = Mail("Posta in arrivo")
     Dim ctl As NTSXXCMAI = Avvia()
     Nodo(ctl, "mario@x.it", "Posta in arrivo")
-    ConDialogo(Of FRMXXSCAR)(Sub() ctl.tlbSpostaEmail_ItemClick(Nothing, Nothing),
+    ConDialogo(Of FRMXXSCAR)(Sub() ctl.tlbSposta_ItemClick(Nothing, Nothing),
                              Sub(frm)
                                frm.dcScar.Position = frm.dcScar.Find("ed_cartella", "Clienti")
                                frm.cmdConferma_Click(Nothing, Nothing)
