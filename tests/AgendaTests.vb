@@ -6,14 +6,7 @@ Public Class AgendaTests
   Private Function Avvia(ByVal oApp As CLE__APP) As NTSXXCMAI
     CLE__APP.Risposte = New Queue(Of Object)
     NuovoAccount(oApp, "pop@localhost")
-    Dim oMenu As New CLE__MENU(oApp)
-    Dim frm As New FRM__CHIL
-    frm.Init(oMenu, Nothing, oApp.Ditta)
-    Dim ctl As New NTSXXCMAI With {.Dock = DockStyle.Fill}
-    frm.Controls.Add(ctl)
-    ctl.NTSSetParam(oMenu, "", "BNXXCMAI", Nothing)
-    frm.Show()
-    Return ctl
+    Return ApriPosta(oApp)
   End Function
 
   ' An activity of the host (hours with hundredths) with its state; executed ones were done as planned.
