@@ -106,8 +106,8 @@ Partial Public Class CLEXXCMAI
     End Try
   End Function
 
-  ' Messages that came into the inbox of the mailbox (IMAP: INBOX) after strDataDa (a date as the
-  ' current culture writes it).
+  ' Messages that came into the inbox of the mailbox (IMAP: INBOX) after strDataDa (a date as text:
+  ' the caller's round-trip form keeps the fractions of a second that em_dtins has).
   Public Overridable Function ContaPostaInArrivo(ByVal strMailserver As String, ByVal strCartella As String, ByRef lNuove As Integer, ByVal strDataDa As String) As Boolean
     Try
       If strCartella = "Posta in arrivo" AndAlso CheckAccountImap(oApp.Ditta, strMailserver) Then strCartella = "INBOX"

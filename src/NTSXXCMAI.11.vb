@@ -77,7 +77,7 @@ Partial Public Class NTSXXCMAI
                         End Select
 
                         For lCount = 0 To arListaEmail.Count - 1
-                            If Not oCleCmai.ContaPostaInArrivo(NTSCStr(arListaEmail(lCount)), "Posta in arrivo", lNuove, dtLastUpdatePostaInArrivo.ToString) Then Return
+                            If Not oCleCmai.ContaPostaInArrivo(NTSCStr(arListaEmail(lCount)), "Posta in arrivo", lNuove, dtLastUpdatePostaInArrivo.ToString("o")) Then Return
 
                             arNewMail.Add(lNuove)
                             lTotale = lTotale + lNuove
@@ -186,6 +186,7 @@ Partial Public Class NTSXXCMAI
             edFiltroEmail.Text = ""
             edFiltroLead.Text = "0"
             edFiltroConto.Text = "0"
+            edFiltroOperat.Text = ""
 
             strEmailFiltro = ""
 

@@ -141,9 +141,12 @@ Partial Public Class NTSXXCMAI
     If strPrefix = "" Then grCmai.Refresh() Else grInvio.Refresh()
   End Sub
 
+  ' From the reply and forward items (the sender) only the focused mail, the one answered, is marked.
   Public Overridable Sub tlbLetta_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles tlbLetta.ItemClick
     Try
-      If bCmai Then SegnaLetta(RigheScelte(grvCmai, ""), "", "S") Else SegnaLetta(RigheScelte(grvInvio, "i"), "i", "S")
+      Dim grvGrid As NTSGridView = If(bCmai, grvCmai, grvInvio)
+      Dim strPrefix As String = If(bCmai, "", "i")
+      SegnaLetta(If(sender Is tlbLetta, RigheScelte(grvGrid, strPrefix), {grvGrid.NTSGetCurrentDataRow}), strPrefix, "S")
     Catch ex As Exception
       Dim strErr As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
     End Try

@@ -254,6 +254,26 @@ Public Class AgendaTests
     Assert.Equal({"DITTA1:anna", "DITTA2:luca"}, Concessi(oApp))
   End Sub
 
+  ' With no focused data row (chosen company's grants just read, last grant deleted) the focus handler
+  ' reads the new-item row: no error, the operator column locked on a saved grant, open on none.
+  <Fact>
+  Public Sub AccessiAgenda_SenzaRigaFocalizzataNessunErrore()
+    Dim oApp As CLE__APP = NuovaApp()
+    oApp.DbExec("INSERT INTO operat (opnome) VALUES ('anna'); INSERT INTO acccrm VALUES ('DITTA1', 'mario', 'anna')")
+    oApp.DbExec("INSERT INTO tabditt VALUES ('DITTA1', 'Ditta uno'), ('DITTA2', 'Ditta due'); INSERT INTO opditt VALUES ('mario', 'DITTA1'), ('mario', 'DITTA2')")
+    Dim ctl As NTSXXCMAI = Avvia(oApp)
+    CLE__APP.Messaggi.Clear()
+    CLE__APP.Risposte.Enqueue("DITTA1")
+    ConAccessi(ctl, Sub(frm)
+                      Assert.False(frm.opcr_opnome.Enabled)
+                      CLE__APP.Risposte.Enqueue(DialogResult.Yes)
+                      frm.tlbCancella_ItemClick(Nothing, Nothing)
+                      Assert.True(frm.opcr_opnome.Enabled)
+                    End Sub)
+    Assert.Equal({"Scegliere la ditta", "Cancellare la riga corrente?"}, CLE__APP.Messaggi.Take(2))
+    Assert.Equal(2, CLE__APP.Messaggi.Count)
+  End Sub
+
   ' Rules the jobs rest on.
 
   <Fact>

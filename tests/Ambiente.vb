@@ -41,6 +41,12 @@ Public Module Ambiente
     Return oCle
   End Function
 
+  ' A click on a toolbar or menu item.
+  Public Sub Clic(ByVal it As DevExpress.XtraBars.BarItem)
+    GetType(DevExpress.XtraBars.BarItem).GetMethod("OnItemClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(it, Nothing)
+    Application.DoEvents()
+  End Sub
+
   ' Opens the mail window as Program.Main does and returns the control in it, shown and laid out.
   Public Function ApriPosta(ByVal oApp As CLE__APP) As NTSXXCMAI
     Dim frm As FRM__CHIL = Program.ApriPosta(New CLE__MENU(oApp))

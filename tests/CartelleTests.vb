@@ -222,6 +222,29 @@ Public Class CartelleTests
     Assert.Null(Avvia("luigi").tvCartelle.Nodes("mario@x.it"))
   End Sub
 
+  ' A toolbar click first ends the edit of the cell in progress: Salva saves the name still being typed.
+  <Fact>
+  Public Sub Condividi_SalvaPrendeIlNomeAncoraInScrittura()
+    Cartelle("Progetti")
+    Dim ctl As NTSXXCMAI = Avvia()
+    Nodo(ctl, "mario@x.it", "Progetti")
+    Dim arSalvati() As String = Nothing
+    ConDialogo(Of FRMXXCOND)(Sub() ctl.tlbCondividi_ItemClick(Nothing, Nothing),
+                             Sub(frm)
+                               frm.grvCond.NTSNuovo("")
+                               Dim dgv As DataGridView = frm.grCond.Controls.OfType(Of DataGridView).First
+                               dgv.CurrentCell = dgv(dgv.Columns("eda_operat").Index, frm.dcCond.Position)
+                               dgv.BeginEdit(True)
+                               dgv.EditingControl.Text = "luigi"
+                               Clic(frm.tlbSalva)
+                               arSalvati = Elenco("SELECT eda_operat FROM emaildac")
+                               CType(frm.dcCond.DataSource, DataTable).RejectChanges()
+                               frm.Close()
+                             End Sub)
+    Assert.Equal({"luigi"}, arSalvati)
+    Assert.Empty(CLE__APP.Messaggi)
+  End Sub
+
   <Fact>
   Public Sub RecordSalva_RifiutaOperatoreInesistenteIlProprietarioEIDoppioni()
     Cartelle("Progetti")

@@ -102,6 +102,10 @@ Public Class FiltriTests
     Assert.Equal({o1}, Righe(ctl))
     Assert.Equal("luigi - Luigi Verdi", ctl.lbEmailFiltro.Text)
 
+    ' Rimuovi clears every filter type: the whole folder again.
+    ctl.cmdRimuoviFiltro_Click(ctl, Nothing)
+    Assert.Equal({l1, l2, l3, c1, c2, o1}, Righe(ctl))
+
     ' An unknown code: its error, and the list stays as it was.
     Applica(ctl, "Lead", ctl.edFiltroLead, "99")
     Assert.Contains("Lead inesistente", CLE__APP.Messaggi)
@@ -109,7 +113,7 @@ Public Class FiltriTests
     Assert.Contains("Conto inesistente", CLE__APP.Messaggi)
     Applica(ctl, "Operatore", ctl.edFiltroOperat, "nessuno")
     Assert.Contains("Operatore inesistente", CLE__APP.Messaggi)
-    Assert.Equal({o1}, Righe(ctl))
+    Assert.Equal({l1, l2, l3, c1, c2, o1}, Righe(ctl))
   End Sub
 
   <Fact>

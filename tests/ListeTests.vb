@@ -37,12 +37,6 @@ Public Class ListeTests
     Application.DoEvents()
   End Sub
 
-  ' A click on a toolbar or menu item.
-  Private Shared Sub Clic(ByVal it As BarItem)
-    GetType(BarItem).GetMethod("OnItemClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(it, Nothing)
-    Application.DoEvents()
-  End Sub
-
   Private Function Letta(ByVal lId As Integer) As String
     Return CStr(oApp.DbScalar("SELECT em_letta FROM emails WHERE em_id = @p0", lId))
   End Function
@@ -141,7 +135,9 @@ Public Class ListeTests
   Public Sub RispondiRispondiATuttiInoltra_ApronoLaComposizione()
     NuovoAccount(oApp, POP)
     Dim lId As Integer = Mail("Posta in arrivo", "Domanda")
+    Dim lSpuntata As Integer = Mail("Posta in arrivo", "Spuntata", "N", 2)
     Dim ctl As NTSXXCMAI = Avvia()
+    ctl.grvCmai.GetDataRow(1)("xx_sel") = "S"
     For Each prova In {Tuple.Create(CType(ctl.tlbRisp, BarItem), "Rispondi"), Tuple.Create(CType(ctl.tlbRispTutti, BarItem), "RispTutti"),
                        Tuple.Create(CType(ctl.tlbInoltr, BarItem), "Inoltro")}
       Clic(prova.Item1)
@@ -152,6 +148,7 @@ Public Class ListeTests
       frm.Dispose()
     Next
     Assert.Equal("S", Letta(lId))
+    Assert.Equal("N", Letta(lSpuntata))
   End Sub
 
   <Fact>
@@ -227,6 +224,28 @@ Public Class ListeTests
     Assert.Equal(2, ctl.grvCmai.RowCount)
     Assert.Equal("È arrivata una nuova e-mail", ctl.NotifyIcon1.Text)
     Assert.Equal("Posta in arrivo (1)", ctl.tvCartelle.SelectedNode.Text)
+
+    ' Announced once, even when it came in the same second as the notice, before it.
+    Dim dtAvviso As Date = ctl.dtLastUpdatePostaInArrivo
+    oApp.DbExec("UPDATE emails SET em_dtins = @p0", dtAvviso.AddTicks(-(dtAvviso.Ticks Mod TimeSpan.TicksPerSecond) \ 2))
+    ctl.NotifyIcon1.Text = ""
+    ctl.tmAggiorna_Tick(Nothing, Nothing)
+    Assert.Equal("", ctl.NotifyIcon1.Text)
+  End Sub
+
+  ' A right click on a row other than the focused one focuses that row, and its menu opens there.
+  <Fact>
+  Public Sub ClicDestroSuUnAltraRiga_LaFocalizza()
+    NuovoAccount(oApp, POP)
+    For i As Integer = 1 To 3
+      Mail("Posta in arrivo", "Mail " & i, "N", i)
+    Next
+    Dim ctl As NTSXXCMAI = Avvia()
+    Dim dgv As DataGridView = ctl.grCmai.Controls.OfType(Of DataGridView).First
+    Dim rc As Rectangle = dgv.GetCellDisplayRectangle(dgv.Columns("em_oggetto").Index, 2, False)
+    GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dgv, {New MouseEventArgs(MouseButtons.Right, 1, rc.X + 5, rc.Y + 5, 0)})
+    Application.DoEvents()
+    Assert.Equal("Mail 3", ctl.grvCmai.NTSGetCurrentDataRow()("em_oggetto"))
   End Sub
 
   <Fact>

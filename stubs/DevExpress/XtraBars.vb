@@ -147,7 +147,9 @@ Namespace Global.DevExpress.XtraBars
       End Get
     End Property
 
+    ' As leaving the cell does, a click first ends the edit of a grid cell in progress on the bars' form.
     Protected Friend Overridable Sub OnItemClick()
+      If Manager IsNot Nothing AndAlso Manager.Form IsNot Nothing Then XtraGrid.GridGrid.EndEdits(Manager.Form)
       RaiseEvent ItemClick(Me, New ItemClickEventArgs)
     End Sub
 

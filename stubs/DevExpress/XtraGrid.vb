@@ -87,6 +87,7 @@ Namespace Global.DevExpress.XtraGrid
     Inherits DataGridView
     Friend View As GridView
     Private bUser As Boolean
+    Private bDestro As Boolean
     Private nReset As Integer
 
     Public Sub New()
@@ -104,6 +105,7 @@ Namespace Global.DevExpress.XtraGrid
     ' A row change asked by the user passes through the view's BeforeLeaveRow first. When the
     ' handlers reset the rows (Mono resets them at every AcceptChanges), the move is made afterwards.
     Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
+      If bDestro Then Return False
       If bUser AndAlso View IsNot Nothing AndAlso CurrentCellAddress.Y >= 0 AndAlso rowIndex <> CurrentCellAddress.Y Then
         bUser = False
         If IsCurrentCellInEditMode AndAlso Not EndEdit() Then Return False
@@ -117,17 +119,20 @@ Namespace Global.DevExpress.XtraGrid
       Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
     End Function
 
-    ' A right click first focuses the row under the pointer (for the context menus).
+    ' A right click first focuses the row under the pointer (for the context menus); that move,
+    ' made or deferred, is its only one: the grid's own move of the click is left out.
     Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
       bUser = True
       Try
         If e.Button = MouseButtons.Right Then
           Dim h As HitTestInfo = HitTest(e.X, e.Y)
           If h.RowIndex >= 0 AndAlso h.ColumnIndex >= 0 Then CurrentCell = Me(h.ColumnIndex, h.RowIndex)
+          bDestro = True
         End If
         MyBase.OnMouseDown(e)
       Finally
         bUser = False
+        bDestro = False
       End Try
     End Sub
 
@@ -148,6 +153,13 @@ Namespace Global.DevExpress.XtraGrid
         bUser = False
       End Try
     End Function
+
+    ' Ends the edit of the cell in progress in the grids inside c.
+    Friend Shared Sub EndEdits(ByVal c As Control)
+      For Each ch As Control In c.Controls
+        If TypeOf ch Is GridGrid AndAlso CType(ch, GridGrid).IsCurrentCellInEditMode Then CType(ch, GridGrid).EndEdit() Else EndEdits(ch)
+      Next
+    End Sub
   End Class
 
 End Namespace
@@ -655,10 +667,12 @@ Namespace Global.DevExpress.XtraGrid.Views.Grid
       End Get
     End Property
 
+    ' With no data row focused, the new-item row is: its cells hold the empty values of a new row.
     Public Function GetFocusedRowCellValue(ByVal col As GridColumn) As Object
       Dim r As DataRow = GetDataRow(FocusedRowHandle)
-      If r Is Nothing OrElse col Is Nothing OrElse Not r.Table.Columns.Contains(col.FieldName) Then Return Nothing
-      Return r(col.FieldName)
+      Dim dt As DataTable = If(r IsNot Nothing, r.Table, If(bs IsNot Nothing AndAlso TypeOf bs.List Is DataView, CType(bs.List, DataView).Table, Nothing))
+      If dt Is Nothing OrElse col Is Nothing OrElse Not dt.Columns.Contains(col.FieldName) Then Return Nothing
+      Return If(r Is Nothing, dt.Columns(col.FieldName).DefaultValue, r(col.FieldName))
     End Function
 
     Public Sub SetRowCellValue(ByVal rowHandle As Integer, ByVal fieldName As String, ByVal value As Object)
