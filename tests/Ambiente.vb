@@ -47,6 +47,37 @@ Public Module Ambiente
     Application.DoEvents()
   End Sub
 
+  ' Answers for the next questions, in order.
+  Public Sub Rispondi(ByVal ParamArray ar() As Object)
+    For Each o As Object In ar
+      CLE__APP.Risposte.Enqueue(o)
+    Next
+  End Sub
+
+  ' apri opens a modal dialog of type T: azione runs on it once shown, then it is closed.
+  Public Sub ConDialogo(Of T As Form)(ByVal apri As Action, ByVal azione As Action(Of T))
+    Dim errore As Exception = Nothing
+    Dim bVisto As Boolean
+    Using tm As New Timer With {.Interval = 50}
+      AddHandler tm.Tick, Sub()
+                            Dim frm As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
+                            If frm Is Nothing Then Return
+                            tm.Stop()
+                            bVisto = True
+                            Try
+                              azione(frm)
+                            Catch ex As Exception
+                              errore = ex
+                            End Try
+                            If frm.Visible Then frm.Close()
+                          End Sub
+      tm.Start()
+      apri()
+    End Using
+    If errore IsNot Nothing Then Throw New Exception(errore.Message, errore)
+    Assert.True(bVisto, GetType(T).Name & " not shown")
+  End Sub
+
   ' Opens the mail window as Program.Main does and returns the control in it, shown and laid out.
   Public Function ApriPosta(ByVal oApp As CLE__APP) As NTSXXCMAI
     Dim frm As FRM__CHIL = Program.ApriPosta(New CLE__MENU(oApp))

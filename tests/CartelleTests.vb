@@ -33,29 +33,6 @@ Public Class CartelleTests
     Return n
   End Function
 
-  Private Shared Sub Rispondi(ByVal ParamArray ar() As Object)
-    For Each o As Object In ar
-      CLE__APP.Risposte.Enqueue(o)
-    Next
-  End Sub
-
-  ' apri opens a modal dialog of type T: azione runs on it once shown.
-  Private Shared Sub ConDialogo(Of T As Form)(ByVal apri As Action, ByVal azione As Action(Of T))
-    Dim bVisto As Boolean
-    Using tm As New Timer With {.Interval = 50}
-      AddHandler tm.Tick, Sub()
-                            Dim frm As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
-                            If frm Is Nothing Then Return
-                            tm.Stop()
-                            bVisto = True
-                            azione(frm)
-                          End Sub
-      tm.Start()
-      apri()
-    End Using
-    Assert.True(bVisto, GetType(T).Name & " not shown")
-  End Sub
-
   Private Sub Cartelle(ByVal ParamArray ar() As String)
     For Each s As String In ar
       Dim arLiv As String() = (s & "\\").Split("\"c)

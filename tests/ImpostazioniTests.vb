@@ -7,36 +7,6 @@ Public Class ImpostazioniTests
     Return ApriPosta(oApp)
   End Function
 
-  ' apri opens a modal dialog of type T: azione runs on it once shown, then it is closed.
-  Private Shared Sub ConDialogo(Of T As Form)(ByVal apri As Action, ByVal azione As Action(Of T))
-    Dim errore As Exception = Nothing
-    Dim bVisto As Boolean
-    Using tm As New Timer With {.Interval = 50}
-      AddHandler tm.Tick, Sub()
-                            Dim frm As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
-                            If frm Is Nothing Then Return
-                            tm.Stop()
-                            bVisto = True
-                            Try
-                              azione(frm)
-                            Catch ex As Exception
-                              errore = ex
-                            End Try
-                            If frm.Visible Then frm.Close()
-                          End Sub
-      tm.Start()
-      apri()
-    End Using
-    If errore IsNot Nothing Then Throw New Exception(errore.Message, errore)
-    Assert.True(bVisto, GetType(T).Name & " not shown")
-  End Sub
-
-  Private Shared Sub Rispondi(ByVal ParamArray ar() As DialogResult)
-    For Each r As DialogResult In ar
-      CLE__APP.Risposte.Enqueue(r)
-    Next
-  End Sub
-
   Private Shared Function Firma(ByVal oApp As CLE__APP, ByVal strEmail As String) As String
     Return CStr(oApp.DbScalar("SELECT em_firmamail FROM emailacc WHERE em_email = @p0", strEmail))
   End Function
