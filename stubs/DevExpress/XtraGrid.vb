@@ -87,7 +87,7 @@ Namespace Global.DevExpress.XtraGrid
     Inherits DataGridView
     Friend View As GridView
     Private bUser As Boolean
-    Private bDestro As Boolean
+    Private bRightClick As Boolean
     Private nReset As Integer
 
     Public Sub New()
@@ -105,7 +105,7 @@ Namespace Global.DevExpress.XtraGrid
     ' A row change asked by the user passes through the view's BeforeLeaveRow first. When the
     ' handlers reset the rows (Mono resets them at every AcceptChanges), the move is made afterwards.
     Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
-      If bDestro Then Return False
+      If bRightClick Then Return False
       If bUser AndAlso View IsNot Nothing AndAlso CurrentCellAddress.Y >= 0 AndAlso rowIndex <> CurrentCellAddress.Y Then
         bUser = False
         If IsCurrentCellInEditMode AndAlso Not EndEdit() Then Return False
@@ -127,12 +127,12 @@ Namespace Global.DevExpress.XtraGrid
         If e.Button = MouseButtons.Right Then
           Dim h As HitTestInfo = HitTest(e.X, e.Y)
           If h.RowIndex >= 0 AndAlso h.ColumnIndex >= 0 Then CurrentCell = Me(h.ColumnIndex, h.RowIndex)
-          bDestro = True
+          bRightClick = True
         End If
         MyBase.OnMouseDown(e)
       Finally
         bUser = False
-        bDestro = False
+        bRightClick = False
       End Try
     End Sub
 
