@@ -194,7 +194,7 @@ Partial Public Class FRMXXACCC
     ''' </summary>
     Public Overridable Sub grvAccc_NTSFocusedRowChanged(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles grvAccc.NTSFocusedRowChanged
         Try
-            If grvAccc.GetFocusedRowCellValue(opcr_opnome).ToString.Trim <> "" Then
+            If NTSCStr(grvAccc.GetFocusedRowCellValue(opcr_opnome)).Trim <> "" Then
                 Me.opcr_opnome.Enabled = False
             Else
                 GctlSetVisEnab(Me.opcr_opnome, False)
@@ -297,6 +297,7 @@ Partial Public Class FRMXXACCC
                                                 ModuliPtn, ModuliPtnExt, bUsaVar, bUsaVarModuli)
             If DittaCorrente = "" Then
                 Me.Close()
+                Exit Sub
             End If
 
             ' The change-company item is shown only when both flags returned by CambioDitta are
@@ -310,6 +311,7 @@ Partial Public Class FRMXXACCC
 
             If Not Me.oCleCmai.LeggiDatiDitta(DittaCorrente) Then
                 Me.Close()
+                Exit Sub
             End If
             Me.Text = oMenu.SetCaptionDitt(DittaCorrente, Me.Text)
 

@@ -94,7 +94,10 @@ Partial Public Class FRMXXFIRM
 		Try
 			InitControls()
 
-			If Not oCleCmai.CaricaFirma(dttFirm) Then Me.Close()
+			If Not oCleCmai.CaricaFirma(dttFirm) Then
+				Me.Close()
+				Exit Sub
+			End If
 
 			cbDitta.DataSource = dttFirm
 			cbDitta.ValueMember = "val"
@@ -265,16 +268,19 @@ Partial Public Class FRMXXFIRM
 			If strOldDitta <> "" Then
 				dtrTemp = dttFirm.Select("em_email = " & CStrSQL(strOldDitta))
 				strOld = NTSCStr(dtrTemp(0)("em_firmamail"))
-				strNew = NTSCStr(ceEditor.wbEmail.Document.Body.InnerHtml)
+				If tlbFirmaHtml.Checked Then
+					strNew = NTSCStr(ceEditor.wbEmail.Document.Body.InnerHtml)
+				Else
+					strNew = edEditor.Text
+				End If
 
 				' Only the editor text has "///" collapsed to "//"; both sides then have
 				' backslashes turned into slashes, so only differences beyond these count as
 				' unsaved changes.
 				If strOld.Replace("\", "/") <> strNew.Replace("///", "//").Replace("\", "/") Then
 					If oApp.MsgBoxInfoYesNo_DefNo(oApp.Tr(Me, 128965231863906250, "Salvare le eventuali modifiche apportate alla firma?")) = Windows.Forms.DialogResult.Yes Then
-						' Only the HTML editor content is compared and saved here, whichever
-						' editor is shown.
-						Call oCleCmai.SalvaFirm(ceEditor.wbEmail.Document.Body.InnerHtml, dttFirm, strOldDitta)
+						' The content of the editor shown is compared and saved.
+						Call oCleCmai.SalvaFirm(strNew, dttFirm, strOldDitta)
 					End If
 				End If
 

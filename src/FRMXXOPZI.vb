@@ -201,13 +201,19 @@ Partial Public Class FRMXXOPZI
                 ' Some installed families have no Regular style, so building the font throws. The
                 ' fallbacks retry Bold, then Italic. If Italic fails too, the outer handler
                 ' reports it and the item keeps the default drawing.
-                e.Graphics.DrawString(e.Item.ToString(), New System.Drawing.Font(e.Item.ToString(), 9), Brushes.Black, e.Bounds)
+                Using fnt As New System.Drawing.Font(e.Item.ToString(), 9)
+                    e.Graphics.DrawString(e.Item.ToString(), fnt, Brushes.Black, e.Bounds)
+                End Using
             Catch ex As Exception
                 Try 'Provo a mettere il grassetto 
-                    e.Graphics.DrawString(e.Item.ToString(), New System.Drawing.Font(e.Item.ToString(), 9, System.Drawing.FontStyle.Bold), Brushes.Black, e.Bounds)
+                    Using fnt As New System.Drawing.Font(e.Item.ToString(), 9, System.Drawing.FontStyle.Bold)
+                        e.Graphics.DrawString(e.Item.ToString(), fnt, Brushes.Black, e.Bounds)
+                    End Using
                 Catch ex1 As Exception
                     'Altrimento provo con il corsivo 
-                    e.Graphics.DrawString(e.Item.ToString(), New System.Drawing.Font(e.Item.ToString(), 9, System.Drawing.FontStyle.Italic), Brushes.Black, e.Bounds)
+                    Using fnt As New System.Drawing.Font(e.Item.ToString(), 9, System.Drawing.FontStyle.Italic)
+                        e.Graphics.DrawString(e.Item.ToString(), fnt, Brushes.Black, e.Bounds)
+                    End Using
                 End Try
             End Try
             ' Setting this stops the combo from drawing the item text a second time over the

@@ -98,6 +98,7 @@ Partial Public Class NTSXXCMAI
                                 End If
                             Next
 
+                            If NotifyIcon1.Icon IsNot Nothing Then NotifyIcon1.Icon.Dispose()
                             NotifyIcon1.Icon = New Drawing.Icon(oApp.ChildImageDir & "\email.ico")
                             NotifyIcon1.Visible = True
                             NotifyIcon1.ShowBalloonTip(120, NotifyIcon1.Text, strMessaggio, System.Windows.Forms.ToolTipIcon.Info)

@@ -339,7 +339,7 @@ Partial Public Class NTSXXCMAI
             Else
                 razzo = grvInvio.SOLNONEXGetCurrentDataRow
                 arHost = NTSCStr(razzo("emi_mitt")).Split("@")
-                strDisp2 = NTSCStr(razzo("emi_mailserver")) & "|DOM|" & arHost(arHost.Length - 1) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(razzo("codditt")) & " - Mail:" & NTSCStr(razzo("emi_mailserver")) & ")"
+                strDisp2 = NTSCStr(razzo("emi_mailserver")) & "|DOM|@" & arHost(arHost.Length - 1) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(razzo("codditt")) & " - Mail:" & NTSCStr(razzo("emi_mailserver")) & ")"
                 razzo = Nothing
             End If
 

@@ -13,7 +13,7 @@ Partial Public Class NTSXXCMAI
             If Value.Contains("@") Then
                 Dim arWork() As String = Value.Split(New String() {" - "}, StringSplitOptions.RemoveEmptyEntries)
                 If arWork.Length = 1 Then
-                    Value = oParent.DittaCorrente
+                    If oParent IsNot Nothing Then Value = oParent.DittaCorrente
                 Else
                     Value = arWork(1).Trim
                 End If

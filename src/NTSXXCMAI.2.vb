@@ -13,9 +13,9 @@ Partial Public Class NTSXXCMAI
     'UserControl esegue l'override del metodo Dispose per pulire l'elenco dei componenti.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' ceXxvmai is released whatever the value of disposing, and before the base class cleans
-        ' up the control.
-        If Not ceXxvmai Is Nothing Then
+        ' ceXxvmai is released only on an explicit Dispose call, where disposing is True, and
+        ' before the base class cleans up the control.
+        If disposing AndAlso Not ceXxvmai Is Nothing Then
             ceXxvmai.Dispose()
         End If
         ' Clearing the reference makes a second Dispose call skip this block, so ceXxvmai is

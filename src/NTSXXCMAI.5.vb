@@ -38,7 +38,7 @@ Partial Public Class NTSXXCMAI
                 cbFiltroLead.ValueMember = "codditt"
                 cbFiltroLead.DisplayMember = "codditt"
 
-                cbFiltroConto.DataSource = dLead
+                cbFiltroConto.DataSource = dLead.Copy
                 cbFiltroConto.ValueMember = "codditt"
                 cbFiltroConto.DisplayMember = "codditt"
             End If
@@ -236,6 +236,8 @@ Partial Public Class NTSXXCMAI
                 'completo le cartelle dell'utente per la ditta corrente
                 For i = 0 To tvCartelle.Nodes(strOperat).Nodes.Count - 1
                     If Not CompletaCartelleProprie(1, tvCartelle.Nodes(strOperat).Nodes(i), dsTable.Tables("EMAILDIR"), "", "", "", "") Then
+                        strMD5Cartelle = ""
+                        tvCartelle.ResumeLayout()
                         Return False
                     End If
                 Next
@@ -286,6 +288,8 @@ Partial Public Class NTSXXCMAI
                     End While
 
                     If Not CompletaCartelleAltri(dsTable.Tables("EMAILDAC"), arListaEmailAltriOper) Then
+                        strMD5Cartelle = ""
+                        tvCartelle.ResumeLayout()
                         Return False
                     End If
                 End If
@@ -310,6 +314,8 @@ Partial Public Class NTSXXCMAI
         Catch ex As Exception
             Dim strMsgError As String
 
+            strMD5Cartelle = ""
+            tvCartelle.ResumeLayout()
             strMsgError = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Function

@@ -189,7 +189,7 @@ Partial Public Class NTSXXCMAI
                             intCont = grvCmai.FocusedRowHandle
                             For Each rowPosta In SelRows
                                 If Not oCleCmai.CancellaEmail(NTSCStr(rowPosta.Item("em_mailserver")), NTSCStr(rowPosta.Item("em_idmsgserver")), NTSCInt(rowPosta.Item("em_id")), blnEliminaLaRigaSeAncoraAlServer) Then
-                                    Exit Sub
+                                    Exit For
                                 End If
                                 rowPosta.Delete()
                             Next
@@ -202,8 +202,8 @@ Partial Public Class NTSXXCMAI
                             grvCmai.BeginUpdate()
                             intCont = grvCmai.FocusedRowHandle
                             For Each rowPosta In SelRows
-                                If Not oCleCmai.SpostaEmailCartella(strCartella, NTSCStr(grvCmai.NTSGetCurrentDataRow.Item("codditt")), "", Nothing, rowPosta) Then
-                                    Exit Sub
+                                If Not oCleCmai.SpostaEmailCartella(strCartella, NTSCStr(rowPosta.Item("codditt")), "", Nothing, rowPosta) Then
+                                    Exit For
                                 End If
                                 rowPosta.Delete()
                             Next
@@ -222,11 +222,11 @@ Partial Public Class NTSXXCMAI
                                Or NTSCStr(rowPosta.Item("em_cartella")).ToLower.IndexOf("posta in uscita") > -1 _
                                Or NTSCStr(rowPosta.Item("em_cartella")).ToLower.IndexOf("bozze business") > -1 Then
                                 If Not oCleCmai.CancellaEmail(NTSCStr(rowPosta.Item("em_mailserver")), NTSCStr(rowPosta.Item("em_idmsgserver")), NTSCInt(rowPosta.Item("em_id")), blnEliminaLaRigaSeAncoraAlServer) Then
-                                    Exit Sub
+                                    Exit For
                                 End If
                             Else
-                                If Not oCleCmai.SpostaEmailCartella(strCartella, NTSCStr(grvCmai.NTSGetCurrentDataRow.Item("codditt")), "", Nothing, rowPosta) Then
-                                    Exit Sub
+                                If Not oCleCmai.SpostaEmailCartella(strCartella, NTSCStr(rowPosta.Item("codditt")), "", Nothing, rowPosta) Then
+                                    Exit For
                                 End If
                             End If
                             rowPosta.Delete()
@@ -290,7 +290,7 @@ Partial Public Class NTSXXCMAI
                             intCont = grvInvio.FocusedRowHandle
                             For Each rowPosta In SelRows
                                 If Not oCleCmai.CancellaEmail(NTSCStr(rowPosta.Item("emi_mailserver")), NTSCStr(rowPosta.Item("emi_idmsgserver")), NTSCInt(rowPosta.Item("emi_id")), blnEliminaLaRigaSeAncoraAlServer) Then
-                                    Exit Sub
+                                    Exit For
                                 End If
                                 rowPosta.Delete()
                             Next
@@ -303,8 +303,8 @@ Partial Public Class NTSXXCMAI
                             grvInvio.BeginUpdate()
                             intCont = grvInvio.FocusedRowHandle
                             For Each rowPosta In SelRows
-                                If Not oCleCmai.SpostaEmailCartella(strCartella, NTSCStr(grvInvio.NTSGetCurrentDataRow.Item("codditt")), "", Nothing, rowPosta) Then
-                                    Exit Sub
+                                If Not oCleCmai.SpostaEmailCartella(strCartella, NTSCStr(rowPosta.Item("codditt")), "", Nothing, rowPosta) Then
+                                    Exit For
                                 End If
                                 rowPosta.Delete()
                             Next
@@ -318,11 +318,11 @@ Partial Public Class NTSXXCMAI
                         For Each rowPosta In SelRows
                             If NTSCStr(rowPosta.Item("emi_cartella")) = strCartella Then
                                 If Not oCleCmai.CancellaEmail(NTSCStr(rowPosta.Item("emi_mailserver")), NTSCStr(rowPosta.Item("emi_idmsgserver")), NTSCInt(rowPosta.Item("emi_id")), blnEliminaLaRigaSeAncoraAlServer) Then
-                                    Exit Sub
+                                    Exit For
                                 End If
                             Else
-                                If Not oCleCmai.SpostaEmailCartella(strCartella, NTSCStr(grvInvio.NTSGetCurrentDataRow.Item("codditt")), "", Nothing, rowPosta) Then
-                                    Exit Sub
+                                If Not oCleCmai.SpostaEmailCartella(strCartella, NTSCStr(rowPosta.Item("codditt")), "", Nothing, rowPosta) Then
+                                    Exit For
                                 End If
                             End If
                             rowPosta.Delete()

@@ -232,7 +232,7 @@ Partial Public Class NTSXXCMAI
                 nodi = tvCartelle.Nodes.Find(nodo.Name, True)
                 Dim i As Integer
                 For i = 0 To nodi.Length - 1
-                    If (nodi(i).Parent Is Nothing And nodo.Parent Is Nothing) OrElse (nodi(i).Parent.Name = nodo.Parent.Name) Then
+                    If (nodi(i).Parent Is Nothing And nodo.Parent Is Nothing) OrElse (nodi(i).Parent IsNot Nothing AndAlso nodo.Parent IsNot Nothing AndAlso nodi(i).Parent.Name = nodo.Parent.Name) Then
                         tvCartelle.SelectedNode = nodi(i)
                     End If
                 Next i

@@ -44,19 +44,24 @@ Public Class ImpostazioniTests
           Assert.Equal("<b>Uno</b> bis", Firma(oApp, "a@uno.it"))
           Assert.Equal("", wb.Document.Body.InnerHtml)
 
-          ' plain editor
+          ' plain editor: saved, and asked for when switching address
           frm.tlbFirmaHtml.Checked = False
           Assert.True(frm.edEditor.Visible)
           frm.edEditor.Text = "Due"
           Rispondi(DialogResult.Yes)
           frm.tlbSalva_ItemClick(Nothing, Nothing)
           Assert.Equal("Due", Firma(oApp, "b@due.it"))
+          frm.edEditor.Text = "Due bis"
+          Rispondi(DialogResult.Yes)
+          frm.cbDitta.SelectedValue = "a@uno.it"
+          Assert.Equal("Due bis", Firma(oApp, "b@due.it"))
+          frm.cbDitta.SelectedValue = "b@due.it"
 
           frm.tlbFirmaHtml.Checked = True
           wb.Document.Body.InnerHtml = "altro"
           Rispondi(DialogResult.Yes)
           frm.tlbRipristina_ItemClick(Nothing, Nothing)
-          Assert.Equal("Due", wb.Document.Body.InnerHtml)
+          Assert.Equal("Due bis", wb.Document.Body.InnerHtml)
 
           frm.cbDitta.SelectedValue = "a@uno.it"
           Assert.Equal("<b>Uno</b> bis", wb.Document.Body.InnerHtml)
@@ -70,7 +75,7 @@ Public Class ImpostazioniTests
     End Try
     Assert.Empty(CLE__APP.Risposte)
     Assert.Equal("", Firma(oApp, "a@uno.it"))
-    Assert.Equal("Due", Firma(oApp, "b@due.it"))
+    Assert.Equal("Due bis", Firma(oApp, "b@due.it"))
   End Sub
 
   <Fact>
@@ -230,11 +235,20 @@ Public Class ImpostazioniTests
       ctl.tlbSbloccaMitt_ItemClick(Nothing, Nothing)
       Rispondi(DialogResult.Yes)
       ctl.tlbSbloccaDom_ItemClick(Nothing, Nothing)
+
+      ' from the sent list too the domain rule starts with '@'
+      oApp.DbExec("UPDATE emails SET em_cartella = 'Posta inviata'")
+      ctl.tvCartelle.SelectedNode = ctl.tvCartelle.Nodes.Find("Posta inviata", True).First
+      Application.DoEvents()
+      ctl.grInvio.Focus()
+      Rispondi(DialogResult.Yes)
+      ctl.tlbBloccaDom_ItemClick(Nothing, Nothing)
     Finally
       ctl.FindForm.Close()
     End Try
     Assert.Empty(CLE__APP.Risposte)
-    Assert.Equal("Clienti", oApp.DbScalar("SELECT string_agg(re_valazione, ',') FROM regole"))
+    Assert.Equal("Clienti", oApp.DbScalar("SELECT string_agg(re_valazione, ',') FROM regole WHERE re_cond = 'IND'"))
+    Assert.Equal("@y.it", oApp.DbScalar("SELECT string_agg(re_valcond, ',') FROM regole WHERE re_cond = 'DOM'"))
   End Sub
 
   <Fact>
