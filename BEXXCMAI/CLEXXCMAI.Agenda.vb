@@ -1,4 +1,4 @@
-' CLEXXCMAI: agenda, activities and calendar sharing (issue [calendar]).
+' CLEXXCMAI: agenda, activities and calendar sharing.
 ' The host's activities (crmatt), their execution (crmattp), types (tabtipa), leads and calls; the
 ' module's table acccrm holds who may open an operator's agenda (opcr_opnome) per company.
 Partial Public Class CLEXXCMAI

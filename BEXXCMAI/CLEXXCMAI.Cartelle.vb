@@ -1,4 +1,4 @@
-' CLEXXCMAI: delete and move mail, folder management, folder picker and folder sharing (issue [folders]).
+' CLEXXCMAI: delete and move mail, folder management, folder picker and folder sharing.
 ' Folder paths are relative to their mailbox, levels joined with "\" (ed_liv1..ed_liv3: at most 3).
 ' Server side through MailKit: POP3 DELE by UIDL, IMAP \Deleted + EXPUNGE or MOVE (server ids as in
 ' CLEXXCMAI.Scarica.vb). A server id that leaves its mailbox goes into emailuid, so that the download

@@ -1,4 +1,4 @@
-' CLEXXCMAI: filters by address, lead, account and operator, document filter, flat view, quick search (issue [filters]).
+' CLEXXCMAI: filters by address, lead, account and operator, document filter, flat view, quick search.
 Partial Public Class CLEXXCMAI
 
   Public bNoCartelle As Boolean

@@ -1,4 +1,4 @@
-' CLEXXCMAI: signatures, options, rules, block and unblock sender or domain (issue [settings]).
+' CLEXXCMAI: signatures, options, rules, block and unblock sender or domain.
 ' The rules are applied by CLEXXCMAI.Regole.vb.
 Partial Public Class CLEXXCMAI
 

@@ -1,4 +1,4 @@
-' CLEXXCMAI: mail lists, read flags, counters and refresh (issue [lists]).
+' CLEXXCMAI: mail lists, read flags, counters and refresh.
 ' A list is table EMAILS (received) or EMAILSI (sent, outbox, drafts: the same columns with em_ ->
 ' emi_, xx_ -> xxi_, eda_ -> edai_), newest first, within the last lUltimiMesi months (9999 = all).
 Imports System.Text.RegularExpressions

@@ -1,4 +1,4 @@
-' CLEXXCMAI: download from POP3 and IMAP accounts, download one mail again (issue [download]).
+' CLEXXCMAI: download from POP3 and IMAP accounts, download one mail again.
 ' Server id of a message (em_idmsgserver, tombstones in emailuid): POP3 the UIDL; IMAP
 ' "<server folder>|<UIDVALIDITY>|<UID>". IMAP folders keep their server names ("INBOX" included),
 ' levels joined with "\".

@@ -1,6 +1,6 @@
 Imports SytaVan.CLN__STD
 
-' NTSXXCMAI: the grid menu's unblock items (issue [settings]), the inverse of tlbBloccaMitt/tlbBloccaDom.
+' NTSXXCMAI: the grid menu's unblock items, the inverse of tlbBloccaMitt/tlbBloccaDom.
 Partial Public Class NTSXXCMAI
 
   Public Overridable Sub tlbSbloccaMitt_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbSbloccaMitt.ItemClick
