@@ -170,14 +170,14 @@ Partial Public Class FRMXXREGO
 
 
     Public Overridable Overloads Sub grvRegole_NTSRowColChange(ByVal sender As Object, ByRef e As NTSRowColChangeEventArgs) Handles grvRegole.NTSRowColChange
-        Dim strss As String
+        Dim strAzione As String
         Try
             If grvRegole.NTSGetCurrentDataRow Is Nothing Then Exit Sub
 
-            strss = NTSCStr(grvRegole.NTSGetCurrentDataRow("re_azione"))
+            strAzione = NTSCStr(grvRegole.NTSGetCurrentDataRow("re_azione"))
             ' "SPO" is the only action with a folder picker, so the zoom button is shown only on
             ' rows that use it.
-            If strss = "SPO" Then
+            If strAzione = "SPO" Then
 
                 'visualizza lo zoom
                 re_valazione.NTSForzaVisZoom = True
@@ -254,7 +254,7 @@ Partial Public Class FRMXXREGO
         Dim frmXXCmaiScar As FRMXXSCAR
         Dim Param As New CLE__CLDP
         frmXXCmaiScar = Nothing
-        Dim strss As String
+        Dim strAzione As String
         Try
             If grvRegole.NTSGetCurrentDataRow Is Nothing Then Exit Sub
 
@@ -266,8 +266,8 @@ Partial Public Class FRMXXREGO
             ' Zoom only acts on the Valore Azione column of a "SPO" rule. On any other cell it
             ' does nothing.
             If grvRegole.FocusedColumn.Name = "re_valazione" Then
-                strss = NTSCStr(grvRegole.NTSGetCurrentDataRow("re_azione"))
-                If strss = "SPO" Then
+                strAzione = NTSCStr(grvRegole.NTSGetCurrentDataRow("re_azione"))
+                If strAzione = "SPO" Then
                     ' The rule's mailbox is passed to the folder picker.
                     Param.strPar1 = NTSCStr(grvRegole.NTSGetCurrentDataRow("re_email"))
                     'Init
