@@ -8,8 +8,6 @@ Imports SytaVan.BEUtils
 Partial Public Class NTSXXCMAI
     Inherits SOLNONEXUserControl
 
-    Private Shared __ENCList As New ArrayList()
-
     'UserControl esegue l'override del metodo Dispose per pulire l'elenco dei componenti.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
