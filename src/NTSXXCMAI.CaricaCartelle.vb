@@ -126,7 +126,7 @@ Partial Public Class NTSXXCMAI
             Dim i As Integer = 0
             Dim strDittOrig As String = ""
             Dim strbTable As StringBuilder
-            Dim strbMD5 As String
+            Dim strMD5 As String
 
             If Not oCleCmai.IsMailServerImap(strDitta, strInd, New DataTable) Then
                 If Not oCleCmai.CercaIndirizzoDaOperat(strDitta, strInd, strDittOrig) Then
@@ -144,12 +144,12 @@ Partial Public Class NTSXXCMAI
             strbTable = New StringBuilder
             dsTable.WriteXml(New StringWriter(strbTable), XmlWriteMode.WriteSchema)
 
-            strbMD5 = CalcolaMD5(strbTable.ToString)
+            strMD5 = CalcolaMD5(strbTable.ToString)
 
-            If strbMD5 = strMD5Cartelle Then
+            If strMD5 = strMD5Cartelle Then
                 Return True
             Else
-                strMD5Cartelle = strbMD5
+                strMD5Cartelle = strMD5
             End If
 
             strMD5EmailLette = ""

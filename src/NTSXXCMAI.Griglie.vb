@@ -16,7 +16,7 @@ Partial Public Class NTSXXCMAI
     Public Overridable Sub tvCartelle_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles tvCartelle.AfterSelect
         Dim nodeTmp As New TreeNode, strPadre As String = ""
         Dim bRes As Boolean = False
-        Dim strpeoprat As String = ""
+        Dim strEmail As String = ""
 
         Dim arrPath() As String
         Dim dtCartelle As New DataTable
@@ -76,15 +76,15 @@ Partial Public Class NTSXXCMAI
                                 ' Takes the text before the first " - ", so "AB - Description"
                                 ' gives "AB". Text that is empty or only " - " makes (0) throw,
                                 ' and the handler below catches it.
-                                strpeoprat = nodo.Text.Trim.Split(New String() {" - "}, StringSplitOptions.RemoveEmptyEntries)(0)
-                                CercaSottocartelle(nodo, dtCartelle, "", strpeoprat)
+                                strEmail = nodo.Text.Trim.Split(New String() {" - "}, StringSplitOptions.RemoveEmptyEntries)(0)
+                                CercaSottocartelle(nodo, dtCartelle, "", strEmail)
                             Next
                         Case "Ditta"
                             ' A company node can sit under an operator node or under an account
                             ' node. The arguments differ between the two.
                             If e.Node.Parent.Tag.ToString = "Operat" Then
-                                strpeoprat = e.Node.Text.Trim.Split(New String() {" - "}, StringSplitOptions.RemoveEmptyEntries)(0)
-                                CercaSottocartelle(e.Node, dtCartelle, "", strpeoprat)
+                                strEmail = e.Node.Text.Trim.Split(New String() {" - "}, StringSplitOptions.RemoveEmptyEntries)(0)
+                                CercaSottocartelle(e.Node, dtCartelle, "", strEmail)
                             Else
                                 CercaSottocartelle(e.Node, dtCartelle, e.Node.Text.Trim, e.Node.Parent.Text.Trim)
                             End If
@@ -96,8 +96,8 @@ Partial Public Class NTSXXCMAI
                                 If Not strPath.Contains("@") Then
                                     Continue For
                                 End If
-                                strpeoprat = strPath.Trim.Split(New String() {" - "}, StringSplitOptions.RemoveEmptyEntries)(0)
-                                CercaSottocartelle(e.Node, dtCartelle, "", strpeoprat)
+                                strEmail = strPath.Trim.Split(New String() {" - "}, StringSplitOptions.RemoveEmptyEntries)(0)
+                                CercaSottocartelle(e.Node, dtCartelle, "", strEmail)
                             Next
                     End Select
                 End If

@@ -76,8 +76,8 @@ Partial Public Class NTSXXCMAI
 
         oParent.InitControlsBeginEndInit(Me, False)
 
-        Dim l_dtb As New DataTable
-        Dim dParamRestore As CLE__CLDP
+        Dim dttAgende As New DataTable
+        Dim oCldp As CLE__CLDP
 
         Try
             ' Icon paths have their own Try, so a failure on one icon skips the remaining icons
@@ -219,24 +219,24 @@ Partial Public Class NTSXXCMAI
             ' When hosted in FRMCRGLEA the agenda is never given its parameters, so the calendar
             ' button is disabled to keep it from being opened.
             If Me.oParent.Name <> "FRMCRGLEA" Then
-                oCleCmai.GetUserAgenda(oParent.DittaCorrente, l_dtb)
-                dParamRestore = New CLE__CLDP
-                dParamRestore.ctlPar1 = l_dtb
-                Me.cePlan.NTSSetParam(oMenu, oApp.Tr(Me, 128929171623746985, "Agenda di | " & oApp.User.Nome & "|"), oApp.User.Nome, "BNXXCMAI", True, dParamRestore)
+                oCleCmai.GetUserAgenda(oParent.DittaCorrente, dttAgende)
+                oCldp = New CLE__CLDP
+                oCldp.ctlPar1 = dttAgende
+                Me.cePlan.NTSSetParam(oMenu, oApp.Tr(Me, 128929171623746985, "Agenda di | " & oApp.User.Nome & "|"), oApp.User.Nome, "BNXXCMAI", True, oCldp)
             Else
                 tlbCalendario.Enabled = False
             End If
 
             ' A fresh parameter object is created here so the viewer does not receive the agenda's
             ' table in ctlPar1.
-            dParamRestore = New CLE__CLDP
-            dParamRestore.dPar1 = 0
-            dParamRestore.bPar1 = False
-            dParamRestore.bPar2 = False
-            dParamRestore.bPar3 = True
-            dParamRestore.bPar4 = True
-            dParamRestore.bPar5 = True
-            ceXxvmai.NTSSetParam(oMenu, oApp.Tr(Me, 128929204353772396, "Visualizzazione e-mail"), "BNXXCMAI", dParamRestore)
+            oCldp = New CLE__CLDP
+            oCldp.dPar1 = 0
+            oCldp.bPar1 = False
+            oCldp.bPar2 = False
+            oCldp.bPar3 = True
+            oCldp.bPar4 = True
+            oCldp.bPar5 = True
+            ceXxvmai.NTSSetParam(oMenu, oApp.Tr(Me, 128929204353772396, "Visualizzazione e-mail"), "BNXXCMAI", oCldp)
 
             ' The viewer is handed the same oCleCmai instance this panel uses, so both work on one
             ' shared state.
