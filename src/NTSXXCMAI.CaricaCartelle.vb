@@ -14,7 +14,7 @@ Partial Public Class NTSXXCMAI
         Try
             Dim dVal As New DataTable
             Dim dLead As New DataTable
-            Dim dConto As New DataTable
+            Dim dTipork As New DataTable
 
             dVal.Columns.Add("cod", GetType(String))
             dVal.Columns.Add("val", GetType(String))
@@ -43,57 +43,57 @@ Partial Public Class NTSXXCMAI
                 cbFiltroConto.DisplayMember = "codditt"
             End If
 
-            dConto.Columns.Add("val")
-            dConto.Columns.Add("cod")
+            dTipork.Columns.Add("val")
+            dTipork.Columns.Add("cod")
 
-            dConto.Rows.Add("-- Non assegnato --", "-")
+            dTipork.Rows.Add("-- Non assegnato --", "-")
 
             If oMenu.ModuliSupDittaDitt(oParent.DittaCorrente) And 32 Then
-                dConto.Rows.Add("-- Documenti --", "")
-                dConto.Rows.Add("Fatture Imm. emesse", "A")
-                dConto.Rows.Add("D.D.T. emessi", "B")
-                dConto.Rows.Add("Corrispettivi emessi", "C")
-                dConto.Rows.Add("Fatture Diff. emesse", "D")
-                dConto.Rows.Add("Note di Addebito emesse", "E")
-                dConto.Rows.Add("Ric.Fiscale Emessa", "F")
-                dConto.Rows.Add("Riemissione Ric.Fiscali", "I")
-                dConto.Rows.Add("Note Accr. ricevute", "J")
-                dConto.Rows.Add("Fatture Diff. ricevute", "K")
-                dConto.Rows.Add("Fatture Imm. ricevute", "L")
-                dConto.Rows.Add("D.D.T. ricevuti", "M")
-                dConto.Rows.Add("Note Accr. emesse", "N")
-                dConto.Rows.Add("Fatt.Ric.Fisc.Differita", "P")
-                dConto.Rows.Add("Fatt.Ric.Fisc. Emessa", "S")
-                dConto.Rows.Add("Carico da produz.", "T")
-                dConto.Rows.Add("Scarico a produz.", "U")
-                dConto.Rows.Add("Bolle di mov. interna", "Z")
-                dConto.Rows.Add("-- Ordini --", "")
-                dConto.Rows.Add("Impegno di commessa", "#")
-                dConto.Rows.Add("Ord.for.aperto", "$")
-                dConto.Rows.Add("Ordine di produzione", "H")
-                dConto.Rows.Add("Ordine fornitore", "O")
-                dConto.Rows.Add("Preventivo", "Q")
-                dConto.Rows.Add("Impegno cliente", "R")
-                dConto.Rows.Add("Imp.cli.aperto", "V")
-                dConto.Rows.Add("Impegno Trasferimento", "X")
-                dConto.Rows.Add("Impegno di produzione", "Y")
-                dConto.Rows.Add("-- Altro --", "")
-                dConto.Rows.Add("Scadenza", "@")
+                dTipork.Rows.Add("-- Documenti --", "")
+                dTipork.Rows.Add("Fatture Imm. emesse", "A")
+                dTipork.Rows.Add("D.D.T. emessi", "B")
+                dTipork.Rows.Add("Corrispettivi emessi", "C")
+                dTipork.Rows.Add("Fatture Diff. emesse", "D")
+                dTipork.Rows.Add("Note di Addebito emesse", "E")
+                dTipork.Rows.Add("Ric.Fiscale Emessa", "F")
+                dTipork.Rows.Add("Riemissione Ric.Fiscali", "I")
+                dTipork.Rows.Add("Note Accr. ricevute", "J")
+                dTipork.Rows.Add("Fatture Diff. ricevute", "K")
+                dTipork.Rows.Add("Fatture Imm. ricevute", "L")
+                dTipork.Rows.Add("D.D.T. ricevuti", "M")
+                dTipork.Rows.Add("Note Accr. emesse", "N")
+                dTipork.Rows.Add("Fatt.Ric.Fisc.Differita", "P")
+                dTipork.Rows.Add("Fatt.Ric.Fisc. Emessa", "S")
+                dTipork.Rows.Add("Carico da produz.", "T")
+                dTipork.Rows.Add("Scarico a produz.", "U")
+                dTipork.Rows.Add("Bolle di mov. interna", "Z")
+                dTipork.Rows.Add("-- Ordini --", "")
+                dTipork.Rows.Add("Impegno di commessa", "#")
+                dTipork.Rows.Add("Ord.for.aperto", "$")
+                dTipork.Rows.Add("Ordine di produzione", "H")
+                dTipork.Rows.Add("Ordine fornitore", "O")
+                dTipork.Rows.Add("Preventivo", "Q")
+                dTipork.Rows.Add("Impegno cliente", "R")
+                dTipork.Rows.Add("Imp.cli.aperto", "V")
+                dTipork.Rows.Add("Impegno Trasferimento", "X")
+                dTipork.Rows.Add("Impegno di produzione", "Y")
+                dTipork.Rows.Add("-- Altro --", "")
+                dTipork.Rows.Add("Scadenza", "@")
             End If
 
             If oMenu.ModuliExtDittaDitt(oParent.DittaCorrente) And 32 Then
-                dConto.Rows.Add("Offerta", "!")
-                dConto.Rows.Add("Attività", "^")
-                dConto.Rows.Add("Opportunità", "'")
-                dConto.Rows.Add("Campagna", "=")
+                dTipork.Rows.Add("Offerta", "!")
+                dTipork.Rows.Add("Attività", "^")
+                dTipork.Rows.Add("Opportunità", "'")
+                dTipork.Rows.Add("Campagna", "=")
             End If
 
             If CBool(oMenu.ModuliExtDittaDitt(oParent.DittaCorrente) And 32) And bAbilitaCs Then
-                dConto.Rows.Add("Contratti (CS)", "§")
-                dConto.Rows.Add("Chiamate (CS)", "*")
+                dTipork.Rows.Add("Contratti (CS)", "§")
+                dTipork.Rows.Add("Chiamate (CS)", "*")
             End If
 
-            cbTipork.DataSource = dConto
+            cbTipork.DataSource = dTipork
             cbTipork.ValueMember = "cod"
             cbTipork.DisplayMember = "val"
 
