@@ -125,7 +125,7 @@ Partial Public Class NTSXXCMAI
             Me.em_nomemitt.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128929190859693424, "Mittente"), 0, True)
             Me.em_oggetto.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128929190859849676, "Oggetto"), 0, True)
             ' Accepted dates run from 01/01/1900 to 31/12/2099. The sent grid uses the same range.
-            Me.em_dtorsent.NTSSetParamDATA(oMenu, oApp.Tr(Me, 128934956627666477, "Data"), True, "X", NTSCDate(IntSetDate("01/01/1900")), NTSCDate(IntSetDate("31/12/2099")))
+            Me.em_dtorsent.NTSSetParamDATA(oMenu, oApp.Tr(Me, 128934956627666477, "Data"), True, "X", IntSetDate("01/01/1900"), IntSetDate("31/12/2099"))
             Me.em_mitt.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128929190860162180, "E-mail mittente"), 0, True)
             Me.em_codcrac.NTSSetParamNUM(oMenu, oApp.Tr(Me, 128929190860318432, "Attività"), "0", 9, 0, 999999999)
             Me.em_tipork.NTSSetParamSTR(oMenu, oApp.Tr(Me, 128929190860474684, "Tipork offerta"), 0, True)
@@ -153,7 +153,7 @@ Partial Public Class NTSXXCMAI
             Me.emi_prior.NTSSetParamCHK(oMenu, oApp.Tr(Me, 129066601986567620, "!"), "1", Nothing)
             Me.emi_nomemitt.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129066601995473870, "Mittente"), 0, True)
             Me.emi_oggetto.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129066602002505120, "Oggetto"), 0, True)
-            Me.emi_dtorsent.NTSSetParamDATA(oMenu, oApp.Tr(Me, 129066602047817620, "Data"), True, "X", NTSCDate(IntSetDate("01/01/1900")), NTSCDate(IntSetDate("31/12/2099")))
+            Me.emi_dtorsent.NTSSetParamDATA(oMenu, oApp.Tr(Me, 129066602047817620, "Data"), True, "X", IntSetDate("01/01/1900"), IntSetDate("31/12/2099"))
             Me.emi_mitt.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129066602032817620, "E-mail mittente"), 0, True)
             Me.emi_codcrac.NTSSetParamNUM(oMenu, oApp.Tr(Me, 129066602058286370, "Attività"), "0", 9, 0, 999999999)
             Me.emi_tipork.NTSSetParamSTR(oMenu, oApp.Tr(Me, 129066602074223870, "Tipork offerta"), 0, True)
