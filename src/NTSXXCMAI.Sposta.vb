@@ -190,19 +190,19 @@ Partial Public Class NTSXXCMAI
                 Exit Sub
             End If
 
-            Dim strCartllaTipo As String
+            Dim strCartellaTipo As String
 
-            strCartllaTipo = Me.tvCartelle.SelectedNode.Tag.ToString
+            strCartellaTipo = Me.tvCartelle.SelectedNode.Tag.ToString
 
             ' Tags "Ditta", "Email" and "Operat" mark structural nodes. "1" to "3" mark the depth
             ' of the current user's folders. Any other tag belongs to another user's folder.
-            Select Case strCartllaTipo
+            Select Case strCartellaTipo
                 Case "Ditta", "Email", "Operat"
                     oApp.MsgBoxErr(oApp.Tr(Me, 128958534049301321, "Non è possibile spostare la cartella selezionata."))
                     Exit Sub
 
                 Case "1", "2", "3"
-                    intCount = NTSCInt(strCartllaTipo)
+                    intCount = NTSCInt(strCartellaTipo)
 
                 Case Else
                     oApp.MsgBoxErr(oApp.Tr(Me, 128958537271714975, "Non è possibile spostare le cartelle di altri utenti."))
@@ -342,11 +342,11 @@ Partial Public Class NTSXXCMAI
             tnNewNode.Name = strNomeCartella
 
             Dim tnCurrentNode As TreeNode = Me.tvCartelle.SelectedNode
-            Dim strCartllaTipo As String = tnCurrentNode.Tag.ToString
+            Dim strCartellaTipo As String = tnCurrentNode.Tag.ToString
 
             ' Each level passes its ancestors' names, up to the node above "Ditta", and the new
             ' node gets the next depth tag.
-            Select Case strCartllaTipo
+            Select Case strCartellaTipo
                 Case "Ditta"
                     If oCleCmai.NuovaCartella(strNomeCartella, tnCurrentNode.Parent.Name, tnCurrentNode.Name, "", "") = False Then Exit Sub
 
