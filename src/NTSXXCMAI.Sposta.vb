@@ -171,10 +171,10 @@ Partial Public Class NTSXXCMAI
         Dim oFrmXXSCAR As FRMXXSCAR = Nothing
         Dim n As Integer
         Dim i As Integer
-        Dim intCount As Integer
+        Dim intLivello As Integer
         Dim tnNode, tnParentNode As TreeNode
         Dim oCldp As New CLE__CLDP
-        intCount = 0
+        intLivello = 0
 
 
         Try
@@ -202,14 +202,14 @@ Partial Public Class NTSXXCMAI
                     Exit Sub
 
                 Case "1", "2", "3"
-                    intCount = NTSCInt(strCartellaTipo)
+                    intLivello = NTSCInt(strCartellaTipo)
 
                 Case Else
                     oApp.MsgBoxErr(oApp.Tr(Me, 128958537271714975, "Non è possibile spostare le cartelle di altri utenti."))
                     Exit Sub
             End Select
 
-            oCldp.dPar1 = intCount
+            oCldp.dPar1 = intLivello
             oCldp.strPar2 = strDittaInUso
             oCldp.strPar3 = Me.tvCartelle.SelectedNode.Name
 
@@ -228,7 +228,7 @@ Partial Public Class NTSXXCMAI
 
             If oFrmXXSCAR.bOk = False Then Exit Sub
 
-            If oCleCmai.SpostaCartella(oCldp.strPar1, strDittaInUso, Me.tvCartelle.SelectedNode.Name, intCount, oFrmXXSCAR.strCartella, oFrmXXSCAR.strDitta) = False Then
+            If oCleCmai.SpostaCartella(oCldp.strPar1, strDittaInUso, Me.tvCartelle.SelectedNode.Name, intLivello, oFrmXXSCAR.strCartella, oFrmXXSCAR.strDitta) = False Then
                 oApp.MsgBoxErr(oApp.Tr(Me, 128958639201225182, "Non è stato possibile spostare la cartella."))
                 Exit Sub
             End If
@@ -279,12 +279,12 @@ Partial Public Class NTSXXCMAI
     ''' </summary>
     Public Overridable Sub tlbNuovaCartella_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbNuovaCartella.ItemClick, tlbNewDir.ItemClick
         Dim strNomeCartella As String = ""
-        Dim strCartella_tvCartelle As String = ""
+        Dim strDitta_tvCartelle As String = ""
         Dim strEmail_tvCartelle As String = ""
         Dim tnNewNode As New TreeNode
         Dim tnParentNode As New TreeNode
         Dim cldp As New CLE__CLDP
-        Dim bCarImap As Boolean = False
+        Dim bImap As Boolean = False
 
         Try
 
@@ -294,9 +294,9 @@ Partial Public Class NTSXXCMAI
             If Me.tvCartelle.SelectedNode Is Nothing = True OrElse Me.tvCartelle.SelectedNode.Parent Is Nothing = True Then Exit Sub
 
             oCleCmai.CercaIndirizzoDaOperat(strDittaInUso, strOperat, cldp.strPar1)
-            bCarImap = oCleCmai.CheckAccountImap(strDittaInUso, cldp.strPar1)
+            bImap = oCleCmai.CheckAccountImap(strDittaInUso, cldp.strPar1)
 
-            If bCarImap = True Then
+            If bImap = True Then
                 ' For IMAP accounts, the path from TrovaPercorsoCartella must contain "Archivio
                 ' storico Business" and must not contain "Bozze Business". Both are
                 ' case-insensitive substring tests.
@@ -326,7 +326,7 @@ Partial Public Class NTSXXCMAI
                 Exit Sub
             End If
 
-            If bCarImap = True Then
+            If bImap = True Then
                 Select Case strNomeCartella.ToLower
                     ' Reserved names apply only to IMAP accounts and are compared in lower case
                     ' against the whole name.
@@ -373,12 +373,12 @@ Partial Public Class NTSXXCMAI
 
                     Do While tnParentNode.Parent Is Nothing = False
                         tnParentNode = tnParentNode.Parent
-                        If tnParentNode.Tag.ToString = "Ditta" Then strCartella_tvCartelle = tnParentNode.Text
+                        If tnParentNode.Tag.ToString = "Ditta" Then strDitta_tvCartelle = tnParentNode.Text
                         If tnParentNode.Tag.ToString = "Email" Then strEmail_tvCartelle = tnParentNode.Text
                     Loop
 
 
-                    If oCleCmai.NuovaCartellaAltri(strNomeCartella, Me.tvCartelle.SelectedNode.Tag.ToString, strEmail_tvCartelle, strCartella_tvCartelle) = False Then Exit Sub
+                    If oCleCmai.NuovaCartellaAltri(strNomeCartella, Me.tvCartelle.SelectedNode.Tag.ToString, strEmail_tvCartelle, strDitta_tvCartelle) = False Then Exit Sub
 
                     tnNewNode.Tag = Me.tvCartelle.SelectedNode.Tag.ToString & "\" & strNomeCartella
             End Select
