@@ -24,7 +24,7 @@ Partial Public Class NTSXXCMAI
 #Region "Toolbar"
 
     Public Overridable Sub tlbCancellaCartella_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbCancellaCartella.ItemClick, tlbDelDir.ItemClick
-        Dim strNomeImx As String = ""
+        Dim strNomeCartella As String = ""
         Dim intPos As Integer = 0
 
         Dim cDataDel As New CLE__CLDP
@@ -60,23 +60,23 @@ Partial Public Class NTSXXCMAI
                     ' The displayed text may end with a counter in parentheses, such as "inbox
                     ' (12)". The loop walks back to the nearest "(" and trims the text, giving
                     ' "inbox", which is then compared with the system folder names.
-                    strNomeImx = tvCartelle.SelectedNode.Text.ToLower
-                    If strNomeImx.Substring(strNomeImx.Length() - 1, 1) = ")" Then
-                        intPos = strNomeImx.Length() - 1
-                        While strNomeImx.Substring(intPos, 1) <> "("
+                    strNomeCartella = tvCartelle.SelectedNode.Text.ToLower
+                    If strNomeCartella.Substring(strNomeCartella.Length() - 1, 1) = ")" Then
+                        intPos = strNomeCartella.Length() - 1
+                        While strNomeCartella.Substring(intPos, 1) <> "("
                             intPos -= 1
                         End While
-                        strNomeImx = strNomeImx.Substring(0, intPos).Trim
+                        strNomeCartella = strNomeCartella.Substring(0, intPos).Trim
                     End If
 
                     ' System folders are protected only at level 1. The comparison ignores case
                     ' and uses the displayed text with the counter removed, while the delete call
                     ' itself uses nodo.Name.
-                    If strNomeImx = strPostaInviata.ToLower _
-                        Or strNomeImx = strPostaInArrivo.ToLower _
-                        Or strNomeImx = strPostaInUscita.ToLower _
-                        Or strNomeImx = strCestino.ToLower _
-                        Or strNomeImx = strBozze.ToLower Then
+                    If strNomeCartella = strPostaInviata.ToLower _
+                        Or strNomeCartella = strPostaInArrivo.ToLower _
+                        Or strNomeCartella = strPostaInUscita.ToLower _
+                        Or strNomeCartella = strCestino.ToLower _
+                        Or strNomeCartella = strBozze.ToLower Then
                         oApp.MsgBoxErr(oApp.Tr(Me, 128931825683532239, "Non è possibile cancellare la cartella selezionata"))
                         Exit Sub
                     Else
