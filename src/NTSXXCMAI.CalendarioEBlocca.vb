@@ -19,7 +19,7 @@ Partial Public Class NTSXXCMAI
         Dim dtMinTime As Date = Nothing
         Dim nOraTemp As Decimal = 0
         Dim nOraEs As Decimal = 0
-        Dim razzo As DataRow
+        Dim drCal As DataRow
         Dim strOggetto As String = ""
         Dim bintColor As Int32
         Dim bEsettuate, bPreviste, bAnnullate As Boolean
@@ -74,19 +74,19 @@ Partial Public Class NTSXXCMAI
             dtCal.Columns.Add("UTENTE", GetType(String))
 
 
-            For Each razzo In dtCal.Rows
-                strOggetto = NTSCStr(razzo("ca_oggetto"))
-                If NTSCInt(razzo("le_codlead")) <> 0 Then
-                    strOggetto = strOggetto & " (" & NTSCStr(razzo("le_descr1"))
+            For Each drCal In dtCal.Rows
+                strOggetto = NTSCStr(drCal("ca_oggetto"))
+                If NTSCInt(drCal("le_codlead")) <> 0 Then
+                    strOggetto = strOggetto & " (" & NTSCStr(drCal("le_descr1"))
                     ' Lead contact details are appended only when the shown operator matches the
                     ' assigned operator, ignoring case.
-                    If strCaopnome.ToUpper = NTSCStr(razzo("ca_opnomeinc")).ToUpper Then
-                        If NTSCStr(razzo("le_indir")).Trim <> "" Then strOggetto = strOggetto & " - " & NTSCStr(razzo("le_indir"))
-                        If NTSCStr(razzo("le_citta")).Trim <> "" Then strOggetto = strOggetto & " - " & NTSCStr(razzo("le_citta"))
-                        If NTSCStr(razzo("le_telef")).Trim <> "" Then strOggetto = strOggetto & " - " & oApp.Tr(Me, 129078489686181640, "TEL") & " " & NTSCStr(razzo("le_telef"))
-                        If NTSCStr(razzo("le_faxtlx")).Trim <> "" Then strOggetto = strOggetto & " - " & oApp.Tr(Me, 129078492084414062, "FAX") & " " & NTSCStr(razzo("le_faxtlx"))
-                        If NTSCStr(razzo("le_cell")).Trim <> "" Then strOggetto = strOggetto & " - " & oApp.Tr(Me, 129078492069248047, "CEL") & " " & NTSCStr(razzo("le_cell"))
-                        If NTSCStr(razzo("le_email")).Trim <> "" Then strOggetto = strOggetto & " - " & oApp.Tr(Me, 129078492336132812, "E-MAIL") & " " & NTSCStr(razzo("le_email"))
+                    If strCaopnome.ToUpper = NTSCStr(drCal("ca_opnomeinc")).ToUpper Then
+                        If NTSCStr(drCal("le_indir")).Trim <> "" Then strOggetto = strOggetto & " - " & NTSCStr(drCal("le_indir"))
+                        If NTSCStr(drCal("le_citta")).Trim <> "" Then strOggetto = strOggetto & " - " & NTSCStr(drCal("le_citta"))
+                        If NTSCStr(drCal("le_telef")).Trim <> "" Then strOggetto = strOggetto & " - " & oApp.Tr(Me, 129078489686181640, "TEL") & " " & NTSCStr(drCal("le_telef"))
+                        If NTSCStr(drCal("le_faxtlx")).Trim <> "" Then strOggetto = strOggetto & " - " & oApp.Tr(Me, 129078492084414062, "FAX") & " " & NTSCStr(drCal("le_faxtlx"))
+                        If NTSCStr(drCal("le_cell")).Trim <> "" Then strOggetto = strOggetto & " - " & oApp.Tr(Me, 129078492069248047, "CEL") & " " & NTSCStr(drCal("le_cell"))
+                        If NTSCStr(drCal("le_email")).Trim <> "" Then strOggetto = strOggetto & " - " & oApp.Tr(Me, 129078492336132812, "E-MAIL") & " " & NTSCStr(drCal("le_email"))
                     End If
                     strOggetto = strOggetto & ")"
                 End If
@@ -94,84 +94,84 @@ Partial Public Class NTSXXCMAI
                 ' The key is company;activity code;op_codchia. Opening an entry splits it in that
                 ' order, and a zero third part opens the activity screen instead of the call
                 ' screen.
-                razzo("KEY") = NTSCStr(razzo("codditt")) & ";" & NTSCStr(razzo("ca_codcrac")) & ";" & NTSCStr(razzo("op_codchia"))
-                razzo("OGGETTO") = strOggetto
-                razzo("DESCRIZIONE") = NTSCStr(razzo("ca_note")) & " (*COD " & NTSCStr(razzo("ca_codcrac")) & " - LEAD " & NTSCStr(razzo("ca_codlead")) & " - " & NTSCStr(razzo("codditt")) & "*)"
-                razzo("LUOGO") = NTSCStr(razzo("ca_luogo"))
-                razzo("UTENTE") = NTSCStr(razzo("xx_operat")).Trim.ToUpper
+                drCal("KEY") = NTSCStr(drCal("codditt")) & ";" & NTSCStr(drCal("ca_codcrac")) & ";" & NTSCStr(drCal("op_codchia"))
+                drCal("OGGETTO") = strOggetto
+                drCal("DESCRIZIONE") = NTSCStr(drCal("ca_note")) & " (*COD " & NTSCStr(drCal("ca_codcrac")) & " - LEAD " & NTSCStr(drCal("ca_codlead")) & " - " & NTSCStr(drCal("codditt")) & "*)"
+                drCal("LUOGO") = NTSCStr(drCal("ca_luogo"))
+                drCal("UTENTE") = NTSCStr(drCal("xx_operat")).Trim.ToUpper
 
-                strRet = NTSCStr(razzo("cap_status"))
+                strRet = NTSCStr(drCal("cap_status"))
                 ' Any status other than D, E or A leaves STATUS as DBNull.
                 Select Case strRet
                     Case "D"    'Da Eseguire
-                        razzo("STATUS") = 0
+                        drCal("STATUS") = 0
                     Case "E"    'Eseguita
-                        razzo("STATUS") = 1
+                        drCal("STATUS") = 1
                     Case "A"    'Annullata
-                        razzo("STATUS") = 2
+                        drCal("STATUS") = 2
                 End Select
 
-                bintColor = NTSCInt(razzo("tb_color"))
+                bintColor = NTSCInt(drCal("tb_color"))
                 ' Any colour not listed here leaves COLOR as DBNull.
                 Select Case bintColor
                     Case 16777215
-                        razzo("COLOR") = 0
+                        drCal("COLOR") = 0
                     Case 33023
-                        razzo("COLOR") = 1
+                        drCal("COLOR") = 1
                     Case 16776960
-                        razzo("COLOR") = 2
+                        drCal("COLOR") = 2
                     Case 16711680
-                        razzo("COLOR") = 3
+                        drCal("COLOR") = 3
                     Case 16711935
-                        razzo("COLOR") = 4
+                        drCal("COLOR") = 4
                     Case 65535
-                        razzo("COLOR") = 5
+                        drCal("COLOR") = 5
                     Case 16761024
-                        razzo("COLOR") = 6
+                        drCal("COLOR") = 6
                     Case 12632319
-                        razzo("COLOR") = 7
+                        drCal("COLOR") = 7
                     Case 255
-                        razzo("COLOR") = 8
+                        drCal("COLOR") = 8
                     Case 65280
-                        razzo("COLOR") = 9
+                        drCal("COLOR") = 9
                     Case 12632256
-                        razzo("COLOR") = 10
+                        drCal("COLOR") = 10
                     Case 0
-                        razzo("COLOR") = 11
+                        drCal("COLOR") = 11
                 End Select
 
                 ' Only executed rows use the actual date, time and duration; all other statuses
                 ' use the planned ones.
-                If NTSCStr(razzo("cap_status")) <> "E" Then
-                    nOraTemp = NTSCDec(razzo("ca_oraprev"))
+                If NTSCStr(drCal("cap_status")) <> "E" Then
+                    nOraTemp = NTSCDec(drCal("ca_oraprev"))
                     nOraTemp = ConvOra100Ora60(nOraTemp)
                     ' The converted value is read as whole hours plus minutes in the two decimals,
                     ' so 9.30 gives 09:30. An hour outside 0-23 or minutes outside 0-59 makes the
                     ' Date constructor throw, and the Catch ends the whole load without replacing
                     ' the planner table.
-                    dtMinTime = New Date(NTSCDate(razzo("ca_dataprev")).Year, NTSCDate(razzo("ca_dataprev")).Month, NTSCDate(razzo("ca_dataprev")).Day, NTSCInt(Math.Truncate(nOraTemp)), NTSCInt((nOraTemp - NTSCInt(Math.Truncate(nOraTemp))) * 100), 0)
-                    razzo("DATAORASTART") = dtMinTime
+                    dtMinTime = New Date(NTSCDate(drCal("ca_dataprev")).Year, NTSCDate(drCal("ca_dataprev")).Month, NTSCDate(drCal("ca_dataprev")).Day, NTSCInt(Math.Truncate(nOraTemp)), NTSCInt((nOraTemp - NTSCInt(Math.Truncate(nOraTemp))) * 100), 0)
+                    drCal("DATAORASTART") = dtMinTime
 
-                    nOraTemp = NTSCDec(razzo("ca_temppr"))
+                    nOraTemp = NTSCDec(drCal("ca_temppr"))
                     nOraTemp = ConvOra100Ora60(nOraTemp)
                     ' The duration is added to the start, so a start of 09:30 with a duration of
                     ' 1.45 gives 11:15.
                     dtMinTime = dtMinTime.AddHours(NTSCInt(Math.Truncate(nOraTemp)))
                     dtMinTime = dtMinTime.AddMinutes((nOraTemp - NTSCInt(Math.Truncate(nOraTemp))) * 100)
-                    razzo("DATAORASTOP") = dtMinTime
+                    drCal("DATAORASTOP") = dtMinTime
 
 
                 Else
-                    nOraTemp = NTSCDec(razzo("cap_oraes"))
+                    nOraTemp = NTSCDec(drCal("cap_oraes"))
                     nOraTemp = ConvOra100Ora60(nOraTemp)
-                    dtMinTime = New Date(NTSCDate(razzo("cap_dataes")).Year, NTSCDate(razzo("cap_dataes")).Month, NTSCDate(razzo("cap_dataes")).Day, NTSCInt(Math.Truncate(nOraTemp)), NTSCInt((nOraTemp - NTSCInt(Math.Truncate(nOraTemp))) * 100), 0)
-                    razzo("DATAORASTART") = dtMinTime
+                    dtMinTime = New Date(NTSCDate(drCal("cap_dataes")).Year, NTSCDate(drCal("cap_dataes")).Month, NTSCDate(drCal("cap_dataes")).Day, NTSCInt(Math.Truncate(nOraTemp)), NTSCInt((nOraTemp - NTSCInt(Math.Truncate(nOraTemp))) * 100), 0)
+                    drCal("DATAORASTART") = dtMinTime
 
-                    nOraTemp = NTSCDec(razzo("cap_tempes"))
+                    nOraTemp = NTSCDec(drCal("cap_tempes"))
                     nOraTemp = ConvOra100Ora60(nOraTemp)
                     dtMinTime = dtMinTime.AddHours(NTSCInt(Math.Truncate(nOraTemp)))
                     dtMinTime = dtMinTime.AddMinutes((nOraTemp - NTSCInt(Math.Truncate(nOraTemp))) * 100)
-                    razzo("DATAORASTOP") = dtMinTime
+                    drCal("DATAORASTOP") = dtMinTime
                 End If
             Next
 
@@ -299,24 +299,24 @@ Partial Public Class NTSXXCMAI
 
     Public Overridable Sub tlbBloccaMitt_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbBloccaMitt.ItemClick
         Dim strDisp2 As String = ""
-        Dim razzo As DataRow
+        Dim drEmail As DataRow
 
         Try
             ' The focused grid decides the source: received mail uses the em_ columns, otherwise
             ' the sent grid's emi_ columns are used.
             If grvCmai.Focused Then
-                razzo = grvCmai.SOLNONEXGetCurrentDataRow
+                drEmail = grvCmai.SOLNONEXGetCurrentDataRow
                 ' Declining exits before any rule is built or sent.
-                If oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 129527077617431174, "Sei sicuro di voler spostare nel cestino le prossime e-mail che arriveranno da '|" & NTSCStr(razzo("em_mitt")) & "|'?")) <> Windows.Forms.DialogResult.Yes Then Exit Sub
+                If oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 129527077617431174, "Sei sicuro di voler spostare nel cestino le prossime e-mail che arriveranno da '|" & NTSCStr(drEmail("em_mitt")) & "|'?")) <> Windows.Forms.DialogResult.Yes Then Exit Sub
                 ' The rule has the form server|IND|sender|SPO|Cestino (Ditta:company -
                 ' Mail:server).
-                strDisp2 = NTSCStr(razzo("em_mailserver")) & "|IND|" & NTSCStr(razzo("em_mitt")) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(razzo("codditt")) & " - Mail:" & NTSCStr(razzo("em_mailserver")) & ")"
-                razzo = Nothing
+                strDisp2 = NTSCStr(drEmail("em_mailserver")) & "|IND|" & NTSCStr(drEmail("em_mitt")) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(drEmail("codditt")) & " - Mail:" & NTSCStr(drEmail("em_mailserver")) & ")"
+                drEmail = Nothing
             Else
-                razzo = grvInvio.SOLNONEXGetCurrentDataRow
-                If oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 129527061563154918, "Sei sicuro di voler spostare nel cestino le prossime e-mail che arriveranno da '|" & NTSCStr(razzo("emi_mitt")) & "|'?")) <> Windows.Forms.DialogResult.Yes Then Exit Sub
-                strDisp2 = NTSCStr(razzo("emi_mailserver")) & "|IND|" & NTSCStr(razzo("emi_mitt")) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(razzo("codditt")) & " - Mail:" & NTSCStr(razzo("emi_mailserver")) & ")"
-                razzo = Nothing
+                drEmail = grvInvio.SOLNONEXGetCurrentDataRow
+                If oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 129527061563154918, "Sei sicuro di voler spostare nel cestino le prossime e-mail che arriveranno da '|" & NTSCStr(drEmail("emi_mitt")) & "|'?")) <> Windows.Forms.DialogResult.Yes Then Exit Sub
+                strDisp2 = NTSCStr(drEmail("emi_mailserver")) & "|IND|" & NTSCStr(drEmail("emi_mitt")) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(drEmail("codditt")) & " - Mail:" & NTSCStr(drEmail("emi_mailserver")) & ")"
+                drEmail = Nothing
             End If
 
             oCleCmai.BloccaEmail(strDisp2)
@@ -327,20 +327,20 @@ Partial Public Class NTSXXCMAI
     End Sub
     Public Overridable Sub tlbBloccaDom_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbBloccaDom.ItemClick
         Dim strDisp2 As String = ""
-        Dim razzo As DataRow
+        Dim drEmail As DataRow
         Dim arHost() As String
         Try
             If grvCmai.Focused Then
-                razzo = grvCmai.SOLNONEXGetCurrentDataRow
+                drEmail = grvCmai.SOLNONEXGetCurrentDataRow
                 ' The domain is the text after the last '@'. An address without '@' is used whole.
-                arHost = NTSCStr(razzo("em_mitt")).Split("@")
-                strDisp2 = NTSCStr(razzo("em_mailserver")) & "|DOM|@" & arHost(arHost.Length - 1) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(razzo("codditt")) & " - Mail:" & NTSCStr(razzo("em_mailserver")) & ")"
-                razzo = Nothing
+                arHost = NTSCStr(drEmail("em_mitt")).Split("@")
+                strDisp2 = NTSCStr(drEmail("em_mailserver")) & "|DOM|@" & arHost(arHost.Length - 1) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(drEmail("codditt")) & " - Mail:" & NTSCStr(drEmail("em_mailserver")) & ")"
+                drEmail = Nothing
             Else
-                razzo = grvInvio.SOLNONEXGetCurrentDataRow
-                arHost = NTSCStr(razzo("emi_mitt")).Split("@")
-                strDisp2 = NTSCStr(razzo("emi_mailserver")) & "|DOM|@" & arHost(arHost.Length - 1) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(razzo("codditt")) & " - Mail:" & NTSCStr(razzo("emi_mailserver")) & ")"
-                razzo = Nothing
+                drEmail = grvInvio.SOLNONEXGetCurrentDataRow
+                arHost = NTSCStr(drEmail("emi_mitt")).Split("@")
+                strDisp2 = NTSCStr(drEmail("emi_mailserver")) & "|DOM|@" & arHost(arHost.Length - 1) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(drEmail("codditt")) & " - Mail:" & NTSCStr(drEmail("emi_mailserver")) & ")"
+                drEmail = Nothing
             End If
 
             ' The rule is built before asking; answering No discards it.
