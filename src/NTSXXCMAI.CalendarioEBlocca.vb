@@ -21,14 +21,14 @@ Partial Public Class NTSXXCMAI
         Dim nOraEs As Decimal = 0
         Dim drCal As DataRow
         Dim strOggetto As String = ""
-        Dim bintColor As Int32
-        Dim bEsettuate, bPreviste, bAnnullate As Boolean
+        Dim lColore As Int32
+        Dim bEseguite, bPreviste, bAnnullate As Boolean
         Dim strCaopnome As String
 
         Dim dtInizio As Date
         Dim dtFine As Date
 
-        bEsettuate = True
+        bEseguite = True
         bPreviste = True
         bAnnullate = True
 
@@ -53,14 +53,14 @@ Partial Public Class NTSXXCMAI
             strDataStart = dtInizio.ToShortDateString
             strDataEnd = dtFine.ToShortDateString
 
-            bEsettuate = CBool(e.Message.Split(";")(2))
+            bEseguite = CBool(e.Message.Split(";")(2))
             bPreviste = CBool(e.Message.Split(";")(3))
             bAnnullate = CBool(e.Message.Split(";")(4))
             strCaopnome = e.Message.Split(";")(5)
 
             ' With multi-company checked, an empty company code is passed instead of the current
             ' company.
-            lRetVal = oCleCmai.GetDataAgenda(IIf(tlbMultiDitta.Checked, "", oParent.DittaCorrente).ToString, strDataStart, strDataEnd, strCaopnome, bEsettuate, bPreviste, bAnnullate, dtCal)
+            lRetVal = oCleCmai.GetDataAgenda(IIf(tlbMultiDitta.Checked, "", oParent.DittaCorrente).ToString, strDataStart, strDataEnd, strCaopnome, bEseguite, bPreviste, bAnnullate, dtCal)
             If Not lRetVal Then Exit Sub
 
             dtCal.Columns.Add("KEY", GetType(String))
@@ -111,9 +111,9 @@ Partial Public Class NTSXXCMAI
                         drCal("STATUS") = 2
                 End Select
 
-                bintColor = NTSCInt(drCal("tb_color"))
+                lColore = NTSCInt(drCal("tb_color"))
                 ' Any colour not listed here leaves COLOR as DBNull.
-                Select Case bintColor
+                Select Case lColore
                     Case 16777215
                         drCal("COLOR") = 0
                     Case 33023
@@ -298,7 +298,7 @@ Partial Public Class NTSXXCMAI
     End Function
 
     Public Overridable Sub tlbBloccaMitt_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbBloccaMitt.ItemClick
-        Dim strDisp2 As String = ""
+        Dim strRegola As String = ""
         Dim drEmail As DataRow
 
         Try
@@ -310,23 +310,23 @@ Partial Public Class NTSXXCMAI
                 If oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 129527077617431174, "Sei sicuro di voler spostare nel cestino le prossime e-mail che arriveranno da '|" & NTSCStr(drEmail("em_mitt")) & "|'?")) <> Windows.Forms.DialogResult.Yes Then Exit Sub
                 ' The rule has the form server|IND|sender|SPO|Cestino (Ditta:company -
                 ' Mail:server).
-                strDisp2 = NTSCStr(drEmail("em_mailserver")) & "|IND|" & NTSCStr(drEmail("em_mitt")) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(drEmail("codditt")) & " - Mail:" & NTSCStr(drEmail("em_mailserver")) & ")"
+                strRegola = NTSCStr(drEmail("em_mailserver")) & "|IND|" & NTSCStr(drEmail("em_mitt")) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(drEmail("codditt")) & " - Mail:" & NTSCStr(drEmail("em_mailserver")) & ")"
                 drEmail = Nothing
             Else
                 drEmail = grvInvio.SOLNONEXGetCurrentDataRow
                 If oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 129527061563154918, "Sei sicuro di voler spostare nel cestino le prossime e-mail che arriveranno da '|" & NTSCStr(drEmail("emi_mitt")) & "|'?")) <> Windows.Forms.DialogResult.Yes Then Exit Sub
-                strDisp2 = NTSCStr(drEmail("emi_mailserver")) & "|IND|" & NTSCStr(drEmail("emi_mitt")) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(drEmail("codditt")) & " - Mail:" & NTSCStr(drEmail("emi_mailserver")) & ")"
+                strRegola = NTSCStr(drEmail("emi_mailserver")) & "|IND|" & NTSCStr(drEmail("emi_mitt")) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(drEmail("codditt")) & " - Mail:" & NTSCStr(drEmail("emi_mailserver")) & ")"
                 drEmail = Nothing
             End If
 
-            oCleCmai.BloccaEmail(strDisp2)
+            oCleCmai.BloccaEmail(strRegola)
 
         Catch ex As Exception
             Dim strRet As String = GestError(ex, Me, "", oApp.InfoError, oApp.ErrorLogFile, True)
         End Try
     End Sub
     Public Overridable Sub tlbBloccaDom_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbBloccaDom.ItemClick
-        Dim strDisp2 As String = ""
+        Dim strRegola As String = ""
         Dim drEmail As DataRow
         Dim arHost() As String
         Try
@@ -334,18 +334,18 @@ Partial Public Class NTSXXCMAI
                 drEmail = grvCmai.SOLNONEXGetCurrentDataRow
                 ' The domain is the text after the last '@'. An address without '@' is used whole.
                 arHost = NTSCStr(drEmail("em_mitt")).Split("@")
-                strDisp2 = NTSCStr(drEmail("em_mailserver")) & "|DOM|@" & arHost(arHost.Length - 1) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(drEmail("codditt")) & " - Mail:" & NTSCStr(drEmail("em_mailserver")) & ")"
+                strRegola = NTSCStr(drEmail("em_mailserver")) & "|DOM|@" & arHost(arHost.Length - 1) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(drEmail("codditt")) & " - Mail:" & NTSCStr(drEmail("em_mailserver")) & ")"
                 drEmail = Nothing
             Else
                 drEmail = grvInvio.SOLNONEXGetCurrentDataRow
                 arHost = NTSCStr(drEmail("emi_mitt")).Split("@")
-                strDisp2 = NTSCStr(drEmail("emi_mailserver")) & "|DOM|@" & arHost(arHost.Length - 1) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(drEmail("codditt")) & " - Mail:" & NTSCStr(drEmail("emi_mailserver")) & ")"
+                strRegola = NTSCStr(drEmail("emi_mailserver")) & "|DOM|@" & arHost(arHost.Length - 1) & "|SPO|" & "Cestino" & " (Ditta:" & NTSCStr(drEmail("codditt")) & " - Mail:" & NTSCStr(drEmail("emi_mailserver")) & ")"
                 drEmail = Nothing
             End If
 
             ' The rule is built before asking; answering No discards it.
             If oApp.MsgBoxInfoYesNo_DefYes(oApp.Tr(Me, 129527060305162015, "Sei sicuro di voler spostare nel cestino le prossime e-mail che arriveranno dal dominio '|" & arHost(arHost.Length - 1) & "|'?")) = Windows.Forms.DialogResult.Yes Then
-                oCleCmai.BloccaEmail(strDisp2)
+                oCleCmai.BloccaEmail(strRegola)
             End If
 
         Catch ex As Exception
