@@ -12,7 +12,7 @@ Partial Public Class NTSXXCMAI
     ''' </summary>
     Public Overridable Sub cePlan_SOLNONEXRequestData(ByVal sender As System.Object, ByRef e As SOLNONEXEventArgs) Handles cePlan.NTSRequestData
         Dim dtCal As DataTable = New DataTable
-        Dim lRetVal As Boolean
+        Dim bRetVal As Boolean
         Dim strRet As String
         Dim strDataStart As String = ""
         Dim strDataEnd As String = ""
@@ -60,8 +60,8 @@ Partial Public Class NTSXXCMAI
 
             ' With multi-company checked, an empty company code is passed instead of the current
             ' company.
-            lRetVal = oCleCmai.GetDataAgenda(IIf(tlbMultiDitta.Checked, "", oParent.DittaCorrente).ToString, strDataStart, strDataEnd, strCaopnome, bEseguite, bPreviste, bAnnullate, dtCal)
-            If Not lRetVal Then Exit Sub
+            bRetVal = oCleCmai.GetDataAgenda(IIf(tlbMultiDitta.Checked, "", oParent.DittaCorrente).ToString, strDataStart, strDataEnd, strCaopnome, bEseguite, bPreviste, bAnnullate, dtCal)
+            If Not bRetVal Then Exit Sub
 
             dtCal.Columns.Add("KEY", GetType(String))
             dtCal.Columns.Add("OGGETTO", GetType(String))
