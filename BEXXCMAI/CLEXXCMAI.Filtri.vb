@@ -12,7 +12,7 @@ Partial Public Class CLEXXCMAI
 
   ' Addresses of a text ("a@x.it; b@y.it"), lower case, added to ar once each.
   Private Shared Sub AggiungiIndirizzi(ByVal ar As List(Of String), ByVal strTesto As String)
-    For Each s As String In CStr(strTesto & "").ToLower.Split(New Char() {";"c, ","c, " "c}, StringSplitOptions.RemoveEmptyEntries)
+    For Each s As String In (strTesto & "").ToLower.Split(New Char() {";"c, ","c, " "c}, StringSplitOptions.RemoveEmptyEntries)
       If Not ar.Contains(s) Then ar.Add(s)
     Next
   End Sub
@@ -42,8 +42,8 @@ Partial Public Class CLEXXCMAI
       ' account and its contacts; for a lead also the mail linked to it.
       Dim arInd As New List(Of String)
       AggiungiIndirizzi(arInd, strFiltroEmail)
-      Dim arCod() As String = CStr(strCod & "").Split("|"c)
-      Select Case CStr(strTipoFiltro & "").ToLower
+      Dim arCod() As String = (strCod & "").Split("|"c)
+      Select Case (strTipoFiltro & "").ToLower
         Case "email"
           If arInd.Count > 0 Then
             sb.Append(" AND EXISTS (SELECT 1 FROM unnest(" & P(arInd.ToArray) & "::text[]) i WHERE strpos(lower(e.em_mitt || ';' || e.em_dest || ';' || e.em_cc), i) > 0)")
@@ -57,7 +57,7 @@ Partial Public Class CLEXXCMAI
             sb.Append(")")
           End If
         Case "operatore"
-          If CStr(strCod & "").Trim <> "" Then sb.Append(" AND e.em_opmitt = " & P(strCod.Trim))
+          If (strCod & "").Trim <> "" Then sb.Append(" AND e.em_opmitt = " & P(strCod.Trim))
       End Select
 
       ' Document filter: the code's link column; 0 / blank fields are any value.
@@ -68,7 +68,7 @@ Partial Public Class CLEXXCMAI
                       sb.Append(" AND e." & strCampo & " <> 0")
                     End If
                   End Sub
-      Select Case CStr(strTipoRk & "").Trim
+      Select Case (strTipoRk & "").Trim
         Case "", "-"
         Case "^" : Campo("em_codcrac", lAtt, True)
         Case "'" : Campo("em_codoppo", lOppo, True)
@@ -77,7 +77,7 @@ Partial Public Class CLEXXCMAI
         Case "*" : Campo("em_codchia", lChia, True)
         Case Else
           sb.Append(" AND e.em_tipork = " & P(strTipoRk.Trim))
-          If CStr(strSerie & "").Trim <> "" Then sb.Append(" AND e.em_serie = " & P(strSerie.Trim))
+          If (strSerie & "").Trim <> "" Then sb.Append(" AND e.em_serie = " & P(strSerie.Trim))
           Campo("em_anno", lAnno, False)
           Campo("em_numord", lNum, False)
           If strTipoRk.Trim = "!" Then Campo("em_vers", lVers, False)
@@ -162,7 +162,7 @@ Partial Public Class CLEXXCMAI
           If dr.RowState <> DataRowState.Deleted Then arId.Add(NTSCInt(dr(IIf(bCmai, "em_id", "emi_id").ToString)))
         Next
       End If
-      Dim strTrova As String = "%" & CStr(strTesto & "").Trim.Replace("\", "\\").Replace("%", "\%").Replace("_", "\_") & "%"
+      Dim strTrova As String = "%" & (strTesto & "").Trim.Replace("\", "\\").Replace("%", "\%").Replace("_", "\_") & "%"
       Dim dt As DataTable = oApp.DbFill("SELECT e.em_id FROM emails e WHERE (@p5 OR e.em_id = ANY(@p0)) AND ((@p1 AND e.em_oggetto ILIKE @p4) " &
                                         "OR (@p2 AND e.em_testo ILIKE @p4) OR (@p3 AND EXISTS (SELECT 1 FROM emailall a WHERE a.em_id = e.em_id " &
                                         "AND a.eal_nome ILIKE @p4))) ORDER BY e.em_id", arId.ToArray, bOggetto, bMessaggio, bNomeAllegato, strTrova, bTutte)
