@@ -77,7 +77,7 @@ Public Class FRMXXINRI
            InitControlsBeginEndInit(Me, True)
        End Sub
 
-       Public Overridable Sub FRMXXFIRM_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+       Public Overridable Sub FRMXXINRI_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
            Try
                InitControls()
 

@@ -167,7 +167,7 @@ Partial Public Class FRMXXOPZI
 
 
     'Eventi della form 
-    Public Overridable Sub FRMXXFIRM_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Public Overridable Sub FRMXXOPZI_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The order matters. Controls and combo sources must exist before binding, and ApriOpzi
         ' must fill dttOpzi before dcOpzi exposes it.
         Try
