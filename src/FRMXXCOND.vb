@@ -189,7 +189,7 @@ Partial Public Class FRMXXCOND
         End Try
     End Sub
 
-    Public Overridable Sub tlbSolaLettura_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbSolaLettura.ItemClick, tlbSolaLettura.ItemClick
+    Public Overridable Sub tlbSolaLettura_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbSolaLettura.ItemClick
         Try
             oCleCmai.TuttiSolaLettura("S")
             ' The grid is refreshed so it shows the read-only values just set through the entity.
@@ -199,7 +199,7 @@ Partial Public Class FRMXXCOND
         End Try
     End Sub
 
-    Public Overridable Sub tlbNoSolaLettura_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbNoSolaLettura.ItemClick, tlbNoSolaLettura.ItemClick
+    Public Overridable Sub tlbNoSolaLettura_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbNoSolaLettura.ItemClick
         Try
             oCleCmai.TuttiSolaLettura("N")
             grvCond.RefreshData()
