@@ -1,7 +1,7 @@
 Partial Class NTSXXCMAI
     Inherits SytaVan.NTSUserControl
 
-    Private Sub InitializeComponentPart5()
+    Private Sub InitializeComponentBarre()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(NTSXXCMAI))
         '
         'NtsBarManager1

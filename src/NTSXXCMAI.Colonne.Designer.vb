@@ -18,7 +18,7 @@ Partial Public Class NTSXXCMAI
 
     Inherits NTSUserControl
 
-    Private Sub InitializeComponentPart2()
+    Private Sub InitializeComponentColonne()
         '
         'em_vers
         '

@@ -780,10 +780,10 @@ Partial Class NTSXXCMAI
 		Me.em_vers.AppearanceCell.Options.UseTextOptions = True
 		Me.em_vers.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.NoWrap
 		Me.em_vers.Caption = "Versione"
-		Me.InitializeComponentPart2()
-		Me.InitializeComponentPart3()
-		Me.InitializeComponentPart4()
-		Me.InitializeComponentPart5()
+		Me.InitializeComponentColonne()
+		Me.InitializeComponentPannelli()
+		Me.InitializeComponentPannelliFiltro()
+		Me.InitializeComponentBarre()
     End Sub
 
 End Class

@@ -1,7 +1,7 @@
 Partial Class NTSXXCMAI
     Inherits SytaVan.NTSUserControl
 
-    Private Sub InitializeComponentPart3()
+    Private Sub InitializeComponentPannelli()
         '
         'xxi_all
         '

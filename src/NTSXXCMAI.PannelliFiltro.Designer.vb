@@ -4,7 +4,7 @@ Partial Class NTSXXCMAI
     'NOTA: la procedura che segue è richiesta da Progettazione Windows Form
     'Può essere modificata in Progettazione maschere.
     'Non modificarla nell'editor del codice.
-    Private Sub InitializeComponentPart4()
+    Private Sub InitializeComponentPannelliFiltro()
         '
         'edConto
         '
